@@ -39,12 +39,11 @@ Public Class frmMain
         Try
             'Set Current Director and Project
             m_strCurrentDirectory = Application.ExecutablePath
-            ' Strips the last 12 characters of the executable path. The result is the folder,
-            ' still ending in a backslash, only when the executable file name is exactly 12
-            ' characters long: "C:\Apps\abcdefgh.exe" gives "C:\Apps\". Later paths append
-            ' "\Data\..." to it, and RemoveAllFile appends "Data\Attached\" with no leading
-            ' separator.
-            m_strCurrentProjectDirectory = m_strCurrentDirectory.Remove(Len(m_strCurrentDirectory) - 12, 12)
+            ' Strips the 11 characters of "Daldavo.exe" from the executable path, so the folder
+            ' keeps its trailing separator: "C:\Apps\Daldavo.exe" gives "C:\Apps\". Later paths
+            ' append "\Data\..." to it, and RemoveAllFile appends "Data\Attached\" with no
+            ' leading separator.
+            m_strCurrentProjectDirectory = m_strCurrentDirectory.Remove(Len(m_strCurrentDirectory) - 11, 11)
 
             ' Clears attachment folders left from the last run. It must follow the line above
             ' because its path is built from m_strCurrentProjectDirectory.
@@ -106,9 +105,8 @@ Public Class frmMain
 
     Public Sub UpdateStylesheet(ByVal currentDirectory As String)
         Try
-            ' This is the same file as "StyleSheet.xsl" in btnPrint_Click, since Windows paths are
-            ' not case sensitive.
-            Dim stylesheetPath As String = currentDirectory & "\Data\Lookup\Stylesheet.xsl"
+            ' The same file as "StyleSheet.xsl" in btnPrint_Click and the print previews.
+            Dim stylesheetPath As String = currentDirectory & "\Data\Lookup\StyleSheet.xsl"
             Dim cssName As String = currentDirectory & "\Data\Lookup\Styles.css"
 
             Dim xmlDoc As XmlDocument = New XmlDocument
