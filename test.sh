@@ -4,7 +4,7 @@
 # Mono with MONO_IOMAP=all, inside a virtual X display.
 set -e
 cd "$(dirname "$0")"
-dotnet build Daldavo.slnx -nologo -v q
+dotnet build Daldavo.slnx -nologo -v q -clp:ErrorsOnly
 out=tests/Daldavo.Tests/bin/Debug/net48
 cd "$out"
 export MONO_IOMAP=all

@@ -75,9 +75,9 @@ Public Class frmDisbursements
         ' Shadows hides the inherited Validated event, so this name calls the function below.
         l_Valid = Validated()
         If l_Valid = True Then
-            ' Hidden rather than closed, so the instance in m_objForm.Disbursements keeps the
-            ' entered values.
-            m_objForm.Disbursements.Hide()
+            ' Closing a modal dialog only hides it, so the instance in m_objForm.Disbursements
+            ' keeps the entered values.
+            m_objForm.Disbursements.Close()
             Return
         End If
     End Sub

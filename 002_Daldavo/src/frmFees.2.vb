@@ -121,6 +121,7 @@ Partial Public Class frmFees
 
                 lblFileLenght.Text = String.Empty
                 btnAddress.Visible = False
+                ClearMemberAddressForm()
                 m_objInvoice.LoadInvoice(m_InvoicePath)
                 GetInvoiceToEmail()
                 GetInvoiceFromEmail()
@@ -174,6 +175,7 @@ Partial Public Class frmFees
             txtSummaryTotalThirdPartyDisburse.Text = 0
             txtSummaryTotalThirdPartyTaxes.Text = 0
             m_setzerotofields = False
+            TotalSummary()
         End If
     End Sub
     ''' <summary>

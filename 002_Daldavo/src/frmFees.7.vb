@@ -260,7 +260,7 @@ Partial Public Class frmFees
                     m_objInvoice.SaveNewInvoiceNumber(m_dt, m_strCurrentProjectDirectory, m_dtCorrespondFee, m_dtCorrespondDisbursments, m_dtThirdPartydFee, m_dtThirdPartydDisburse)
                     m_objInvoice.invoicenumber = txtInvoiceNumber.Text
                     ' Clearing the flag here means the import delete below also runs after a
-                    ' renumbered import, using the number now in the text box.
+                    ' renumbered import, removing the file the form opened.
                     m_objInvoice.InvoiceNumChange = False
                 Else
                     m_objInvoice.Save(m_dt, m_dtCorrespondFee, m_dtCorrespondDisbursments, m_dtThirdPartydFee, m_dtThirdPartydDisburse)
@@ -270,7 +270,7 @@ Partial Public Class frmFees
             If m_IsInvoice = False And m_objInvoice.InvoiceNumChange = False Then
                 ' File.Delete does not raise when the file is absent, so an import with no
                 ' matching XML passes through.
-                File.Delete(m_strCurrentProjectDirectory & "\Data\Imports\" & txtInvoiceNumber.Text & ".XML")
+                File.Delete(m_strCurrentProjectDirectory & "\Data\Imports\" & m_InvoiceNumber & ".xml")
             End If
             ' The first test compares text with a number, so VB converts the text and any zero
             ' form such as "0.000" matches. Text that is not a number raises here, after the

@@ -135,7 +135,7 @@ Partial Public Class frmFees
             lu.SetAttribute("address", txtRemitAddressLine1.Text)
             lu.SetAttribute("address1", txtRemitAddressLine2.Text)
             lu.SetAttribute("address2", txtRemitAddressLine3.Text)
-            lu.SetAttribute("address3", txtRemitAddressLine4.Text)
+            lu.SetAttribute("address4", txtRemitAddressLine4.Text)
             lu.SetAttribute("accnum", txtRemitAccNumber.Text)
             lu.SetAttribute("accsort", txtRemitSortCode.Text)
             lu.SetAttribute("accswift", txtRemitSwift.Text)

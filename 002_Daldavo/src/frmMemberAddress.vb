@@ -138,14 +138,14 @@ Public Class frmMemberAddress
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         'Close the form without saving the details
         m_bolChange = False
-        ' The form is hidden rather than closed so the same instance can be shown again.
-        modVariables.m_objForm.MemberAddress.Hide()
+        ' Closing a modal dialog only hides it, so the same instance can be shown again.
+        modVariables.m_objForm.MemberAddress.Close()
     End Sub
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         ' Save changed member
         SaveMembersRefData()
         m_bolChange = True
-        modVariables.m_objForm.MemberAddress.Hide()
+        modVariables.m_objForm.MemberAddress.Close()
     End Sub
     Public Sub SaveMembersRefData()
         Dim strTitle As String = "::" & "SaveMembersRefData"

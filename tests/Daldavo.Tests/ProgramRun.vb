@@ -10,7 +10,6 @@ Public NotInheritable Class ProgramRun
     Implements IDisposable
 
     Public Shared ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
-    Private Shared ReadOnly Pristine As String = Path.Combine(Path.GetTempPath(), "daldavo-lookup-" & Process.GetCurrentProcess().Id)
     Private ReadOnly m_thread As Thread
     Public ReadOnly Main As frmMain
 
@@ -24,12 +23,11 @@ Public NotInheritable Class ProgramRun
     End Sub
 
     Public Sub New(Optional setup As Action = Nothing)
-        If Not Directory.Exists(Pristine) Then CopyFolder(DataPath("Lookup"), Pristine)
         For Each name In {"Invoices", "Imports", "Archive", "Reject", "Attached", "Lookup"}
             If Directory.Exists(DataPath(name)) Then Directory.Delete(DataPath(name), True)
             If name <> "Attached" Then Directory.CreateDirectory(DataPath(name))
         Next
-        CopyFolder(Pristine, DataPath("Lookup"))
+        CopyFolder(Path.Combine(Folder, "Shipped"), DataPath("Lookup"))
         If setup IsNot Nothing Then setup()
         Dim entry As MethodInfo = GetType(frmMain).Assembly.EntryPoint
         m_thread = New Thread(Sub() entry.Invoke(Nothing, New Object() {New String() {}}))
@@ -55,9 +53,30 @@ Public NotInheritable Class ProgramRun
         Main.Invoke(work)
     End Sub
 
-    ''' <summary>Presses a button without waiting for what it opens.</summary>
+    ''' <summary>Presses a button without waiting for what it opens, on the tab page it sits on.</summary>
     Public Sub Click(button As Button)
-        Main.BeginInvoke(New Action(Sub() button.PerformClick()))
+        Main.BeginInvoke(New Action(Sub()
+                                        ShowTabOf(button)
+                                        button.PerformClick()
+                                    End Sub))
+    End Sub
+
+    ''' <summary>Types into a box and moves on to the next control, so its Leave handlers run.</summary>
+    Public Sub TypeInto(box As Control, text As String)
+        OnUi(Sub()
+                 ShowTabOf(box)
+                 box.Focus()
+                 box.Text = text
+                 box.FindForm().SelectNextControl(box, True, True, True, True)
+             End Sub)
+    End Sub
+
+    Private Shared Sub ShowTabOf(control As Control)
+        Dim parent = control.Parent
+        Do Until parent Is Nothing
+            If TypeOf parent Is TabPage Then CType(parent.Parent, TabControl).SelectedTab = CType(parent, TabPage)
+            parent = parent.Parent
+        Loop
     End Sub
 
     Public Function OpenForms() As Form()
@@ -96,11 +115,24 @@ Public NotInheritable Class ProgramRun
         Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
         Dim caption = OnUi(Function() box.Text)
         OnUi(Sub() box.DialogResult = result)
-        WaitUntil(Function() Not OnUi(Function() box.Visible))
+        WaitClosed(box)
         Return caption & ": " & text
     End Function
 
+    ''' <summary>Waits until a window is gone and, for a dialog, until its ShowDialog has returned.</summary>
+    Public Sub WaitClosed(form As Form)
+        WaitUntil(Function() OnUi(Function() Not form.Visible AndAlso Not form.Modal))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The program keeps its closed dialogs in m_objForm. Mono would finalize them at process
+        ' exit, after its graphics are gone, and crash; they are disposed here on the UI thread.
+        OnUi(Sub()
+                 For Each field In GetType(clsFormObjects).GetFields(BindingFlags.Instance Or BindingFlags.NonPublic)
+                     Dim dialog = TryCast(field.GetValue(m_objForm), Form)
+                     If dialog IsNot Nothing AndAlso Not dialog.Visible Then dialog.Dispose()
+                 Next
+             End Sub)
         Try
             For Each f In OpenForms().Reverse()
                 OnUi(Sub() If f.Modal Then f.DialogResult = DialogResult.Cancel Else f.Close())
