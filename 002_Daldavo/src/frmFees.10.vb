@@ -56,11 +56,12 @@ Partial Public Class frmFees
 
     ''' <summary>
     ''' Grants the current Windows user full control of the file as an extra Allow rule; existing
-    ''' rules are kept.
+    ''' rules are kept. Skipped where the platform has no Windows access rules.
     ''' </summary>
     Private Sub SetPermissionToFile(ByVal SavedFileName As String)
         Const strProcName As String = "::SetPermissionToFile"
         Try
+            If Environment.OSVersion.Platform <> PlatformID.Win32NT Then Exit Sub
             Dim CurrentUser As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent()
             AddFileSecurity(SavedFileName, CurrentUser.Name, System.Security.AccessControl.FileSystemRights.FullControl, System.Security.AccessControl.AccessControlType.Allow)
         Catch ex As Exception

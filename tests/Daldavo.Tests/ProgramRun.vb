@@ -109,6 +109,17 @@ Public NotInheritable Class ProgramRun
         Return CType(WaitFor(Function(f) TypeOf f Is TForm), TForm)
     End Function
 
+    ''' <summary>Waits for the file dialog to show, types the file's full path and presses Open.</summary>
+    Public Sub ChooseFile(dialog As FileDialog, file As String)
+        Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog)
+        WaitUntil(Function() OnUi(Function() CType(field("form"), Form).Visible))
+        OnUi(Sub()
+                 CType(field("fileNameComboBox"), ComboBox).Text = file
+                 CType(field("openSaveButton"), Button).PerformClick()
+             End Sub)
+        WaitClosed(CType(field("form"), Form))
+    End Sub
+
     ''' <summary>Waits for a message box, answers it and gives back its caption and text.</summary>
     Public Function Answer(Optional result As DialogResult = DialogResult.OK) As String
         Dim box = WaitFor(Function(f) f.GetType().Name = "MessageBoxForm")
