@@ -982,6 +982,8 @@ Public Class frmInvoiceList
 
       txtresponse = reader.ReadToEnd()
       Console.WriteLine(reader.ReadToEnd())
+      ' Closing hands the connection back; an open response holds one of the two per host.
+      response.Close()
 
       ' Process the response
       If txtresponse <> String.Empty Then
@@ -1136,6 +1138,8 @@ Public Class frmInvoiceList
 
       txtresponse = reader.ReadToEnd()
       Console.WriteLine(reader.ReadToEnd())
+      ' Closing hands the connection back; an open response holds one of the two per host.
+      response.Close()
 
       strTest = ""
 

@@ -1,8 +1,8 @@
 Public Class frmPassword
 
     ''' <summary>
-    ''' Hides rather than closes so the caller can still read the stored values; the flag marks that
-    ''' OK was pressed, not that the credentials were checked.
+    ''' Ends the modal dialog with OK, which only hides it, so the caller can still read the stored
+    ''' values; the flag marks that OK was pressed, not that the credentials were checked.
     ''' </summary>
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         m_objCommon.General.g_PasswordValid = True
@@ -10,7 +10,7 @@ Public Class frmPassword
         ' Only the login name is trimmed; the password is kept exactly as typed.
         m_objCommon.General.g_UserName = Trim(txtUserName.Text)
         m_objCommon.General.g_PasswordValid = True
-        m_objForm.Password.Hide()
+        m_objForm.Password.DialogResult = DialogResult.OK
     End Sub
 
     Public Sub initForm()
@@ -22,7 +22,7 @@ Public Class frmPassword
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         m_objCommon.General.g_PasswordValid = False
-        m_objForm.Password.Hide()
+        m_objForm.Password.Close()
     End Sub
 
     Private Sub frmPassword_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -30,10 +30,10 @@ Public Class frmPassword
     End Sub
 
     ''' <summary>
-    ''' Closing the window any other way counts as cancel.
+    ''' Closing the window any other way than OK counts as cancel.
     ''' </summary>
     Private Sub frmPassword_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        m_objCommon.General.g_PasswordValid = False
+        If DialogResult <> DialogResult.OK Then m_objCommon.General.g_PasswordValid = False
     End Sub
 
     Private Sub txtUserName_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUserName.GotFocus

@@ -1,0 +1,88 @@
+Imports Portal
+
+Public Class PortalTests
+    Implements IDisposable
+
+    ''' <summary>The portal stand-in, serving a fresh copy of its folder on the address SystemRefData.xml names.</summary>
+    Private ReadOnly m_portalFolder As String = Path.Combine(Path.GetTempPath(), "daldavo-portal-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly m_portal As PortalServer
+
+    Public Sub New()
+        For Each f In Directory.GetFiles(Path.Combine(ProgramRun.Folder, "PortalData"), "*", SearchOption.AllDirectories)
+            Dim target = m_portalFolder & f.Substring(Path.Combine(ProgramRun.Folder, "PortalData").Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            File.Copy(f, target)
+        Next
+        m_portal = New PortalServer(m_portalFolder)
+        m_portal.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_portal.Stop()
+    End Sub
+
+    Private Function Received(club As String) As String()
+        Dim folder = Path.Combine(m_portalFolder, "Received", club)
+        Return If(Directory.Exists(folder), Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n).ToArray(), New String() {})
+    End Function
+
+    ''' <summary>Opens Sent, picks the club, ticks every invoice listed and presses OK.</summary>
+    Private Shared Function SendAll(run As ProgramRun, club As String) As frmInvoiceList
+        run.Click(run.Main.btnSent)
+        Dim list = run.WaitFor(Of frmInvoiceList)()
+        run.OnUi(Sub()
+                     list.cmbClubList.SelectedItem = club
+                     For Each item As ListViewItem In list.lstInvoices.Items
+                         item.Checked = True
+                     Next
+                 End Sub)
+        run.Click(list.btnOk)
+        Return list
+    End Function
+
+    Private Shared Sub LogIn(run As ProgramRun, user As String, password As String)
+        Dim login = run.WaitFor(Of frmPassword)()
+        run.OnUi(Sub()
+                     login.txtUserName.Text = user
+                     login.txtPassWord.Text = password
+                 End Sub)
+        run.Click(login.btnOk)
+    End Sub
+
+    <Fact>
+    Public Sub WrongPasswordSendsNothingThenTheRightOneSendsAndArchives()
+        Using run As New ProgramRun(Sub()
+                                        ProgramRun.Place("INV-1001.xml", "Invoices")
+                                        ProgramRun.Place("INV-1002.xml", "Invoices")
+                                    End Sub)
+            Dim list = SendAll(run, "North Mutual")
+            LogIn(run, "sam", "wrong")
+            Assert.StartsWith("Authentication Error: Your username and/or password were not recognized", run.Answer())
+            run.WaitClosed(list)
+            Assert.Empty(Received("11"))
+            Assert.Equal(2, Directory.GetFiles(ProgramRun.DataPath("Invoices")).Length)
+
+            list = SendAll(run, "North Mutual")
+            LogIn(run, "sam", "harbour1")
+            Assert.StartsWith("Send Invoice : Invoices - INV-100", run.Answer())
+            run.WaitClosed(list)
+            Assert.Equal({"INV-1001.xml", "INV-1002.xml"}, Received("11"))
+            Assert.Empty(Directory.GetFiles(ProgramRun.DataPath("Invoices")))
+            Assert.Empty(GridColumn(run, run.Main.dgvInvoice, "Invoice #"))
+            Assert.Equal(Date.Today.ToString("yyyy-MM-dd"), Attr(ProgramRun.DataPath("Archive", "INV-1001.xml"), "/invoice/@archiveDate"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceForAClubNotApprovedIsNotAcceptedAndStays()
+        Using run As New ProgramRun(Sub() ProgramRun.Place("INV-1003.xml", "Invoices"))
+            Dim list = SendAll(run, "Harbour Club")
+            LogIn(run, "sam", "harbour1")
+            Assert.Equal("Invoice Not Accepted: Correspondent is not approved for the selected Club: Harbour Club", run.Answer())
+            run.WaitClosed(list)
+            Assert.Empty(Received("12"))
+            Assert.True(File.Exists(ProgramRun.DataPath("Invoices", "INV-1003.xml")))
+            Assert.Equal({"INV-1003"}, GridColumn(run, run.Main.dgvInvoice, "Invoice #"))
+        End Using
+    End Sub
+End Class
