@@ -1405,7 +1405,7 @@ Public Class frmImport
                                     End If
                                     If fragFeddochildnode.Name = "total_amount" Then
 
-                                        fragFeddochildnode.InnerText = CStr(tempdecFeeAmount)
+                                        fragFeddochildnode.InnerText = fragnode2.ChildNodes(4).InnerText
 
 
                                     End If
@@ -1479,7 +1479,7 @@ Public Class frmImport
                                     If fradoc.Name = "total_amount" Then
 
 
-                                        fradoc.InnerText = CStr(tempdecFeeAmount)
+                                        fradoc.InnerText = fragnode2.ChildNodes(4).InnerText
 
                                     End If
                                 Next
@@ -1555,10 +1555,10 @@ Public Class frmImport
                                 End If
                             End If
                             If fragFeddochildnode.Name = "base_amount" Then
-                                If fradoc.ChildNodes(14).InnerText = String.Empty Then
+                                If fradoc.ChildNodes(4).InnerText = String.Empty Then
                                     fragFeddochildnode.InnerText = "0"
                                 Else
-                                    fragFeddochildnode.InnerText = fradoc.ChildNodes(14).InnerText
+                                    fragFeddochildnode.InnerText = fradoc.ChildNodes(4).InnerText
                                 End If
                             End If
                             If fragFeddochildnode.Name = "total_amount" Then
@@ -2034,7 +2034,7 @@ Public Class frmImport
                                     End If
                                     If fragFeddochildnode.Name = "total_amount" Then
                                         If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                            fragFeddochildnode.InnerText = CStr(tempdecFeeAmount)
+                                            fragFeddochildnode.InnerText = fragnode2.ChildNodes(4).InnerText
                                         Else
                                             fragFeddochildnode.InnerText = CStr(0)
                                         End If
@@ -2095,7 +2095,7 @@ Public Class frmImport
                                 End If
                                 If fradoc.Name = "total_amount" Then
 
-                                    fradoc.InnerText = CStr(tempdecFeeAmount)
+                                    fradoc.InnerText = fragnode2.ChildNodes(4).InnerText
                                 End If
                             Next
                         End If
