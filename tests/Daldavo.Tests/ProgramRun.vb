@@ -109,6 +109,22 @@ Public NotInheritable Class ProgramRun
         Return CType(WaitFor(Function(f) TypeOf f Is TForm), TForm)
     End Function
 
+    ''' <summary>Clicks a control that has no PerformClick (a label, the form itself).</summary>
+    Public Sub ClickOn(control As Control)
+        Main.BeginInvoke(New Action(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})))
+    End Sub
+
+    ''' <summary>Follows the first link of a link label.</summary>
+    Public Sub FollowLink(link As LinkLabel)
+        Main.BeginInvoke(New Action(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})))
+    End Sub
+
+    ''' <summary>The addresses the stand-in browser was given (stubs/iexplore.exe).</summary>
+    Public Shared Function BrowserLog() As String
+        Dim log = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "iexplore.log")
+        Return If(File.Exists(log), File.ReadAllText(log), "")
+    End Function
+
     ''' <summary>Waits for the file dialog to show, types the file's full path and presses Open.</summary>
     Public Sub ChooseFile(dialog As FileDialog, file As String)
         Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog)

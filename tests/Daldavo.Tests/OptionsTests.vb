@@ -1,0 +1,73 @@
+Public Class OptionsTests
+    Private Shared Function OpenOptions(run As ProgramRun) As frmOptions
+        run.Click(run.Main.btnOption)
+        Return run.WaitFor(Of frmOptions)()
+    End Function
+
+    Private Shared Sub SaveProxy(run As ProgramRun, options As frmOptions, useProxy As Boolean, address As String, port As String)
+        run.OnUi(Sub()
+                     options.tabOption.SelectedIndex = 3
+                     options.chkProxy.Checked = useProxy
+                     options.txtAddress.Text = address
+                     options.txtport.Text = port
+                 End Sub)
+        run.Click(options.btnOk)
+    End Sub
+
+    <Fact>
+    Public Sub RefDataEntryRemovedIsGoneFromRefDataWhenTheProgramCloses()
+        Using run As New ProgramRun()
+            Dim options = OpenOptions(run)
+            Assert.Equal({"Bank", "Contractors", "Disbursements", "Invoice From Company", "Members", "Payee", "Third Party Contractors"},
+                         run.OnUi(Function() options.cmbEditMyRef.Items.Cast(Of String)().OrderBy(Function(n) n).ToArray()))
+            run.OnUi(Sub() options.cmbEditMyRef.SelectedItem = "Contractors")
+            Assert.Equal({"Sam Carter"}, run.OnUi(Function() options.lstElements.Items.Cast(Of String)().ToArray()))
+            run.OnUi(Sub() options.lstElements.SelectedIndex = 0)
+            run.Click(options.btnRemoveFromList)
+            ProgramRun.WaitUntil(Function() run.OnUi(Function() options.lstElements.Items.Count) = 0)
+            run.Click(options.btnClose)
+            run.WaitClosed(options)
+        End Using
+        Assert.Equal(0, LoadXml(ProgramRun.DataPath("Lookup", "refdata.xml")).SelectNodes("/invoicedefaults/Contractor_List/*").Count)
+    End Sub
+
+    <Fact>
+    Public Sub AboutHelpAndProxySettings()
+        Using run As New ProgramRun()
+            Dim options = OpenOptions(run)
+            Assert.Equal("2 -  2.03.01", run.OnUi(Function() options.lblVersion.Text))
+            run.Click(options.btnOnlineHelp)
+            run.Click(options.btnRepository)
+            ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("http://127.0.0.1:8765/help/") AndAlso ProgramRun.BrowserLog().Contains("http://127.0.0.1:8765" & vbLf))
+
+            SaveProxy(run, options, True, "", "3128")
+            Assert.Equal("Proxy Address required: Please enter an address for the proxy server.", run.Answer())
+            SaveProxy(run, options, True, "proxy.example", "3128")
+            run.WaitClosed(options)
+            options = OpenOptions(run)
+            run.OnUi(Sub() options.tabOption.SelectedIndex = 3)
+            Assert.True(run.OnUi(Function() options.chkProxy.Checked))
+            Assert.Equal("proxy.example", run.OnUi(Function() options.txtAddress.Text))
+            Assert.Equal("3128", run.OnUi(Function() options.txtport.Text))
+            ' Back to a direct connection, which the portal tests use.
+            SaveProxy(run, options, False, "", "")
+            run.WaitClosed(options)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SplashShowsTheVersionOpensTheWebLinkAndClosesOnAClick()
+        Using run As New ProgramRun()
+            Dim options = OpenOptions(run)
+            run.OnUi(Sub() options.tabOption.SelectedIndex = 1)
+            run.Click(options.btnMore)
+            Dim splash = run.WaitFor(Of frmSplash)()
+            Assert.Equal("Version:2.03.01", run.OnUi(Function() splash.lblVersion.Text))
+            run.FollowLink(splash.lnkdaldavo)
+            ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("www.daldavo.example"))
+            run.ClickOn(splash.lblVersion)
+            ProgramRun.WaitUntil(Function() run.OnUi(Function() splash.IsDisposed OrElse Not splash.Visible))
+            run.Click(options.btnClose)
+        End Using
+    End Sub
+End Class
