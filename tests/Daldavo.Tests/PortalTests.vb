@@ -85,4 +85,26 @@ Public Class PortalTests
             Assert.Equal({"INV-1003"}, GridColumn(run, run.Main.dgvInvoice, "Invoice #"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub NewerPortalVersionBringsItsReferenceFilesIntoLookup()
+        Dim served = Path.Combine(m_portalFolder, "Files", "Correspondents")
+        Dim version = LoadXml(Path.Combine(served, "Version.xml"))
+        CType(version.SelectSingleNode("/version/current"), XmlElement).SetAttribute("minor", "4")
+        version.Save(Path.Combine(served, "Version.xml"))
+        Dim refData = LoadXml(Path.Combine(ProgramRun.Folder, "Shipped", "SystemRefData.xml"))
+        Dim yen = refData.CreateElement("currency")
+        yen.SetAttribute("pkid", "JPY")
+        yen.InnerText = "Yen"
+        refData.SelectSingleNode("/systemdefaults/currencies").AppendChild(yen)
+        refData.Save(Path.Combine(served, "SystemRefData.xml"))
+        Using run As New ProgramRun(Sub() ProgramRun.Place("INV-1001.xml", "Invoices"))
+            Dim list = SendAll(run, "North Mutual")
+            LogIn(run, "sam", "harbour1")
+            Assert.StartsWith("Send Invoice : Invoice - INV-1001", run.Answer())
+            run.WaitClosed(list)
+        End Using
+        Assert.Equal("4", Attr(ProgramRun.DataPath("Lookup", "Version.xml"), "/version/current/@minor"))
+        Assert.Equal("Yen", Attr(ProgramRun.DataPath("Lookup", "SystemRefData.xml"), "//currency[@pkid='JPY']/text()"))
+    End Sub
 End Class
