@@ -1,24 +1,44 @@
 Imports Portal
 
-Public Class PortalTests
+''' <summary>
+''' The portal stand-in, one for the whole class on the address SystemRefData.xml names: the program's
+''' HTTP client keeps idle connections open, and a server restarted on the same port would leave
+''' them hanging. Each test lays out a fresh copy of its folder.
+''' </summary>
+Public Class PortalFixture
     Implements IDisposable
 
-    ''' <summary>The portal stand-in, serving a fresh copy of its folder on the address SystemRefData.xml names.</summary>
-    Private ReadOnly m_portalFolder As String = Path.Combine(Path.GetTempPath(), "daldavo-portal-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "daldavo-portal-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly m_portal As PortalServer
 
     Public Sub New()
-        For Each f In Directory.GetFiles(Path.Combine(ProgramRun.Folder, "PortalData"), "*", SearchOption.AllDirectories)
-            Dim target = m_portalFolder & f.Substring(Path.Combine(ProgramRun.Folder, "PortalData").Length)
+        m_portal = New PortalServer(Folder)
+        m_portal.Start()
+    End Sub
+
+    Public Sub Reset()
+        If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
+        Dim shipped = Path.Combine(ProgramRun.Folder, "PortalData")
+        For Each f In Directory.GetFiles(shipped, "*", SearchOption.AllDirectories)
+            Dim target = Folder & f.Substring(shipped.Length)
             Directory.CreateDirectory(Path.GetDirectoryName(target))
             File.Copy(f, target)
         Next
-        m_portal = New PortalServer(m_portalFolder)
-        m_portal.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_portal.Stop()
+    End Sub
+End Class
+
+Public Class PortalTests
+    Implements IClassFixture(Of PortalFixture)
+
+    Private ReadOnly m_portalFolder As String
+
+    Public Sub New(portal As PortalFixture)
+        portal.Reset()
+        m_portalFolder = portal.Folder
     End Sub
 
     Private Function Received(club As String) As String()
