@@ -18,7 +18,7 @@ Public Class PortalServer
     Private ReadOnly m_listener As New HttpListener()
 
     Public Sub New(ByVal folder As String, Optional ByVal prefix As String = DefaultPrefix)
-        m_folder = folder
+        m_folder = Path.GetFullPath(folder)
         m_listener.Prefixes.Add(prefix)
         m_listener.AuthenticationSchemes = AuthenticationSchemes.Basic
     End Sub
@@ -98,7 +98,7 @@ Public Class PortalServer
             reply.LoadXml("<response><success><referenceDataFiles /></success></response>")
             Dim files = ServedFiles()
             For id = 0 To files.Length - 1
-                If Path.GetDirectoryName(files(id)) = Path.GetFullPath(folder) Then
+                If Path.GetDirectoryName(files(id)) = folder Then
                     Dim entry = reply.CreateElement("file")
                     entry.SetAttribute("filename", Path.GetFileName(files(id)))
                     entry.SetAttribute("fileID", CStr(id + 1))
