@@ -18,12 +18,7 @@ Public Class PortalFixture
 
     Public Sub Reset()
         If Directory.Exists(Folder) Then Directory.Delete(Folder, True)
-        Dim shipped = Path.Combine(ProgramRun.Folder, "PortalData")
-        For Each f In Directory.GetFiles(shipped, "*", SearchOption.AllDirectories)
-            Dim target = Folder & f.Substring(shipped.Length)
-            Directory.CreateDirectory(Path.GetDirectoryName(target))
-            File.Copy(f, target)
-        Next
+        ProgramRun.CopyFolder(Path.Combine(ProgramRun.Folder, "PortalData"), Folder)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -18,8 +18,8 @@ Public NotInheritable Class ProgramRun
     End Function
 
     ''' <summary>Copies a file of TestData into a Data folder, e.g. ("INV-1001.xml", "Invoices").</summary>
-    Public Shared Sub Place(testFile As String, dataFolder As String, Optional asName As String = Nothing)
-        File.Copy(Path.Combine(Folder, "TestData", testFile), DataPath(dataFolder, If(asName, testFile)), True)
+    Public Shared Sub Place(testFile As String, dataFolder As String)
+        File.Copy(Path.Combine(Folder, "TestData", testFile), DataPath(dataFolder, testFile), True)
     End Sub
 
     Public Sub New(Optional setup As Action = Nothing)
@@ -38,10 +38,13 @@ Public NotInheritable Class ProgramRun
         WaitUntil(Function() Not OpenForms().Any(Function(f) TypeOf f Is frmSplash))
     End Sub
 
-    Private Shared Sub CopyFolder(source As String, target As String)
+    ''' <summary>Copies a folder with its subfolders, over whatever the target holds.</summary>
+    Public Shared Sub CopyFolder(source As String, target As String)
         Directory.CreateDirectory(target)
-        For Each f In Directory.GetFiles(source)
-            File.Copy(f, Path.Combine(target, Path.GetFileName(f)), True)
+        For Each f In Directory.GetFiles(source, "*", SearchOption.AllDirectories)
+            Dim copy = target & f.Substring(source.Length)
+            Directory.CreateDirectory(Path.GetDirectoryName(copy))
+            File.Copy(f, copy, True)
         Next
     End Sub
 
