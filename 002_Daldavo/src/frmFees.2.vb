@@ -127,6 +127,13 @@ Partial Public Class frmFees
                 GetInvoiceFromEmail()
 
                 PopulateForm()
+                ' The member's name, address and VAT are the loaded invoice's own; Save writes them back.
+                m_membername = m_objInvoice.membername
+                m_memberad1 = m_objInvoice.memberaddress1
+                m_memberad2 = m_objInvoice.memberaddress2
+                m_memberad3 = m_objInvoice.memberaddress3
+                m_memberad4 = m_objInvoice.memberaddress4
+                m_vat = m_objInvoice.memberVAT
                 FormatGrid()
                 CheckButtons()
                 CheckTab()

@@ -158,6 +158,22 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub OpenedInvoiceKeepsItsOwnMemberThatIsNotInTheList()
+        Const member = "/invoice/header/invoiceTo/member"
+        Using run As New ProgramRun(Sub()
+                                        ProgramRun.Place("INV-1002.xml", "Invoices")
+                                        Dim refdata = LoadXml(ProgramRun.DataPath("Lookup", "refdata.xml"))
+                                        Dim listed = refdata.SelectSingleNode("//memberlist/member")
+                                        listed.ParentNode.RemoveChild(listed)
+                                        refdata.Save(ProgramRun.DataPath("Lookup", "refdata.xml"))
+                                    End Sub)
+            Save(run, EditInvoice(run, 0, "INV-1002"))
+            Assert.Equal(LoadXml(Path.Combine(ProgramRun.Folder, "TestData", "INV-1002.xml")).SelectSingleNode(member).OuterXml,
+                         LoadXml(Outbox("INV-1002")).SelectSingleNode(member).OuterXml)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PrintPreviewWritesTheInvoiceAsHtml()
         File.Delete("result.html")
         Using run As New ProgramRun(Sub() ProgramRun.Place("INV-1001.xml", "Invoices"))
