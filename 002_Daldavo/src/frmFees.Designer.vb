@@ -1390,7 +1390,7 @@ Partial Class frmFees
         Me.dgvCorresDisburse.Name = "dgvCorresDisburse"
         Me.dgvCorresDisburse.ReadOnly = True
         Me.dgvCorresDisburse.RowHeadersVisible = False
-        Me.dgvCorresDisburse.RowTemplate.Height = 16
+        Me.dgvCorresDisburse.RowTemplate.Height = 22
         Me.dgvCorresDisburse.Size = New System.Drawing.Size(590, 90)
         Me.dgvCorresDisburse.TabIndex = 0
         Me.dgvCorresDisburse.TabStop = False
@@ -1493,7 +1493,7 @@ Partial Class frmFees
         Me.dgvCorresFees.Name = "dgvCorresFees"
         Me.dgvCorresFees.ReadOnly = True
         Me.dgvCorresFees.RowHeadersVisible = False
-        Me.dgvCorresFees.RowTemplate.Height = 16
+        Me.dgvCorresFees.RowTemplate.Height = 22
         Me.dgvCorresFees.Size = New System.Drawing.Size(590, 90)
         Me.dgvCorresFees.TabIndex = 0
         Me.dgvCorresFees.TabStop = False
@@ -1750,7 +1750,7 @@ Partial Class frmFees
         DataGridViewCellStyle18.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgvThirdPartyDisburse.RowHeadersDefaultCellStyle = DataGridViewCellStyle18
         Me.dgvThirdPartyDisburse.RowHeadersVisible = False
-        Me.dgvThirdPartyDisburse.RowTemplate.Height = 16
+        Me.dgvThirdPartyDisburse.RowTemplate.Height = 22
         Me.dgvThirdPartyDisburse.Size = New System.Drawing.Size(590, 90)
         Me.dgvThirdPartyDisburse.TabIndex = 0
         '
@@ -1807,7 +1807,7 @@ Partial Class frmFees
         DataGridViewCellStyle39.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.dgvThirdPartyPayments.RowHeadersDefaultCellStyle = DataGridViewCellStyle39
         Me.dgvThirdPartyPayments.RowHeadersVisible = False
-        Me.dgvThirdPartyPayments.RowTemplate.Height = 16
+        Me.dgvThirdPartyPayments.RowTemplate.Height = 22
         Me.dgvThirdPartyPayments.Size = New System.Drawing.Size(590, 90)
         Me.dgvThirdPartyPayments.TabIndex = 0
         Me.dgvThirdPartyPayments.TabStop = False
@@ -2197,7 +2197,7 @@ Partial Class frmFees
         Me.lblSummaryTotalTaxes.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSummaryTotalTaxes.Location = New System.Drawing.Point(173, 157)
         Me.lblSummaryTotalTaxes.Name = "lblSummaryTotalTaxes"
-        Me.lblSummaryTotalTaxes.Size = New System.Drawing.Size(116, 13)
+        Me.lblSummaryTotalTaxes.Size = New System.Drawing.Size(116, 19)
         Me.lblSummaryTotalTaxes.TabIndex = 2
         Me.lblSummaryTotalTaxes.Text = "Total Taxes : "
         Me.lblSummaryTotalTaxes.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -2207,7 +2207,7 @@ Partial Class frmFees
         Me.lblSummaryTotalDisburse.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSummaryTotalDisburse.Location = New System.Drawing.Point(125, 117)
         Me.lblSummaryTotalDisburse.Name = "lblSummaryTotalDisburse"
-        Me.lblSummaryTotalDisburse.Size = New System.Drawing.Size(164, 15)
+        Me.lblSummaryTotalDisburse.Size = New System.Drawing.Size(164, 19)
         Me.lblSummaryTotalDisburse.TabIndex = 1
         Me.lblSummaryTotalDisburse.Text = "Total Disbursements :"
         Me.lblSummaryTotalDisburse.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -2217,7 +2217,7 @@ Partial Class frmFees
         Me.lblSummaryTotalFees.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSummaryTotalFees.Location = New System.Drawing.Point(189, 77)
         Me.lblSummaryTotalFees.Name = "lblSummaryTotalFees"
-        Me.lblSummaryTotalFees.Size = New System.Drawing.Size(100, 13)
+        Me.lblSummaryTotalFees.Size = New System.Drawing.Size(100, 19)
         Me.lblSummaryTotalFees.TabIndex = 0
         Me.lblSummaryTotalFees.Text = "Total Fees :"
         Me.lblSummaryTotalFees.TextAlign = System.Drawing.ContentAlignment.TopRight
