@@ -20,7 +20,9 @@ Public Class PortalServer
     Public Sub New(ByVal folder As String, Optional ByVal prefix As String = DefaultPrefix)
         m_folder = Path.GetFullPath(folder)
         m_listener.Prefixes.Add(prefix)
-        m_listener.AuthenticationSchemes = AuthenticationSchemes.Basic
+        ' Anonymous too, so a request without credentials reaches Answer, which challenges it: with
+        ' Basic alone Mono answers it itself and may leave a POST body unread on the connection.
+        m_listener.AuthenticationSchemes = AuthenticationSchemes.Anonymous Or AuthenticationSchemes.Basic
     End Sub
 
     Public Sub Start()
