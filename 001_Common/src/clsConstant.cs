@@ -40,14 +40,14 @@ namespace Common
 		public const string scFMT_DEFALUTDATE_ISO = "yyyy-MM-dd";
 		//Format ISO
 		public const string scFMT_DATE_ISO = "yyyy-MM-dd";
-		public const string scFMT_DATETIME_ISO = "yyyy-MM-dd HH:MM:SS";
+		public const string scFMT_DATETIME_ISO = "yyyy-MM-dd HH:mm:ss";
 		//Format Mediuem dd mmm yyyy where mmm is short month name
 		public const string scFMT_DATE_MEDIUM = "dd MMM yyyy";
 		/// <summary>
 		/// The format "0" rounds to a whole number, e.g. 12.6 gives "13".
 		/// </summary>
 		public const string scFMT_NUMBER = "0";
-		public const string scFMT_FILE_NAME = "yyyyMMddHHNNSS";
+		public const string scFMT_FILE_NAME = "yyyyMMddHHmmss";
         /// <summary>
         /// In a custom format "/" is replaced by the culture's date separator, so the output
         /// follows the locale unless an invariant culture is passed.

@@ -46,7 +46,9 @@ Public Class RadioListBox
 
                 End If
                 ' Built after BackColor is set, so the brush takes the parent's colour. Moving it
-                ' above the assignments would paint items in the old colour.
+                ' above the assignments would paint items in the old colour. The brush it replaces
+                ' is released, unless it is the shared system brush.
+                If TransparentBrush IsNot SystemBrushes.Control Then TransparentBrush.Dispose()
                 TransparentBrush = New SolidBrush(Me.BackColor)
                 MyBase.BorderStyle = BorderStyle.None
             Else
@@ -89,8 +91,12 @@ Public Class RadioListBox
             RadioState = IIf(Selected, VisualStyles.RadioButtonState.CheckedDisabled, VisualStyles.RadioButtonState.UncheckedDisabled)
         ElseIf (e.State And DrawItemState.Selected) = DrawItemState.Selected AndAlso Not Me.Transparent Then
             PaintBrush = SystemBrushes.HighlightText
-        Else
+        ElseIf ForeColor.IsSystemColor Then
             PaintBrush = SystemBrushes.FromSystemColor(ForeColor)
+        Else
+            ' A colour that is no system colour has no system brush; it gets one of its own,
+            ' released once the item is drawn.
+            PaintBrush = New SolidBrush(ForeColor)
         End If
         RSelect = e.Bounds
         RSelect.Width = DotSize
@@ -99,25 +105,29 @@ Public Class RadioListBox
         ' at X+15 and is Bounds.Width-15 wide.
         Dim RText As Rectangle = New Rectangle(e.Bounds.X + DotSize + 2, e.Bounds.Y, e.Bounds.Width - DotSize - 2, e.Bounds.Height)
         If (Not String.IsNullOrEmpty(Me.DisplayMember)) Then
-            ' With DisplayMember set, every item must be a DataRowView; any other item type makes
-            ' this cast throw.
-            e.Graphics.DrawString(CType(Me.Items(e.Index), DataRowView).Item(Me.DisplayMember).ToString, e.Font, PaintBrush, RText, Align)
+            ' With DisplayMember set, the item's text is that member of the item, whether it is a
+            ' DataRowView or any other object.
+            e.Graphics.DrawString(Me.GetItemText(Me.Items(e.Index)), e.Font, PaintBrush, RText, Align)
         Else
             e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, PaintBrush, RText, Align)
         End If
         e.DrawFocusRectangle()
+        If Not ForeColor.IsSystemColor AndAlso PaintBrush IsNot SystemBrushes.GrayText AndAlso PaintBrush IsNot SystemBrushes.HighlightText Then PaintBrush.Dispose()
 
     End Sub
 
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
+        MyBase.OnParentChanged(e)
         ' Rerunning the setter picks up the new parent's BackColor, so a transparent list keeps
-        ' matching whatever container it is moved into.
-        Transparent = IsTransparent
+        ' matching whatever container it is moved into. A list that is not transparent keeps its
+        ' own colour and border.
+        If IsTransparent Then Transparent = IsTransparent
     End Sub
 
     Protected Overrides Sub OnParentBackColorChanged(ByVal e As System.EventArgs)
+        MyBase.OnParentBackColorChanged(e)
         ' Reapplied so a transparent list follows later changes to the parent's colour.
-        Transparent = IsTransparent
+        If IsTransparent Then Transparent = IsTransparent
     End Sub
 
 End Class

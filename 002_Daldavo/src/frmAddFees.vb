@@ -58,6 +58,7 @@ Public Class frmAddFees
                 'Try to open the refdata document
                 If Daldavo.m_objCommon.General.OpenRefData(m_CurrentProjectDirectory) = False Then
                     Me.Close()
+                    Exit Sub
                 End If
             End If
 
@@ -184,13 +185,14 @@ Public Class frmAddFees
                     txtDate.Focus()
                     Exit Function
                 End If
-                ' The year is taken as the text after the second "/" of the short date string.
-                ' With a d/m/yyyy pattern that is the four-digit year, and it must fall between
-                ' 999 and 9999.
-                xPos = InStr(1, CDate(txtDate.Text).ToShortDateString, "/")
-                xPos1 = InStr(xPos + 1, CDate(txtDate.Text).ToShortDateString, "/")
-                If IsNumeric(Mid(CDate(txtDate.Text).ToShortDateString, xPos1 + 1)) = True Then
-                    If Mid(CDate(txtDate.Text).ToShortDateString, xPos1 + 1) < 999 Or Mid(CDate(txtDate.Text).ToShortDateString, xPos1 + 1) > 9999 Then
+                ' The year is taken as the text after the second "/" of the date written as
+                ' dd/MM/yyyy, whatever the culture's own pattern, and it must fall between 999
+                ' and 9999.
+                Dim strDate As String = CDate(txtDate.Text).ToString(Common.clsConstant.scFMT_FESSABLE_DATE, Globalization.CultureInfo.InvariantCulture)
+                xPos = InStr(1, strDate, "/")
+                xPos1 = InStr(xPos + 1, strDate, "/")
+                If IsNumeric(Mid(strDate, xPos1 + 1)) = True Then
+                    If Mid(strDate, xPos1 + 1) < 999 Or Mid(strDate, xPos1 + 1) > 9999 Then
                         MsgBox("Incorrect date year. ", MsgBoxStyle.OkOnly, "Data Validation")
                         Validated = False
                         txtDate.Focus()
@@ -226,10 +228,10 @@ Public Class frmAddFees
 
             'Unit cost check
 
-            If txtUnitCost.Text = "" Then
+            If cmbUnitOfMeasure.Text = "" Then
                 MsgBox("Unit of Measure is a mandatory. ", MsgBoxStyle.OkOnly, "Data Validation")
                 Validated = False
-                txtUnitCost.Focus()
+                cmbUnitOfMeasure.Focus()
                 Exit Function
             End If
 
@@ -294,12 +296,12 @@ Public Class frmAddFees
     End Function
 
     ''' <summary>
-    ''' Builds an XPath string literal for the contractor name, so quotes in the name cannot end the
-    ''' literal early. Double quotes are used unless the value contains one. Single quotes are used
+    ''' Builds an XPath string literal for a name typed by the user (contractor, member, payee,
+    ''' account), so quotes in the name cannot end the literal early. Double quotes are used unless the value contains one. Single quotes are used
     ''' unless it contains one. A value holding both is split with concat(), e.g. O'Neil "Jr"
     ''' becomes concat("O'Neil ",'"',"Jr",'"',"").
     ''' </summary>
-    Private Function XPathLiteral(ByVal value As String) As String
+    Friend Shared Function XPathLiteral(ByVal value As String) As String
         If Not value.Contains("""") Then Return """" & value & """"
         If Not value.Contains("'") Then Return "'" & value & "'"
         Return "concat(""" & value.Replace("""", """,'""',""") & """)"
@@ -361,8 +363,8 @@ Public Class frmAddFees
 
                     WorkPerformedNode.SetAttribute("name", cmbContractor.Text)
                     ' Here the rate goes through Val before being stored, unlike the
-                    ' Contractor_List branch.
-                    WorkPerformedNode.SetAttribute("rate", Val(Daldavo.m_objCommon.LocalSetting.ConvertNumericToISO(txtUnitCost.Text)))
+                    ' Contractor_List branch, and is written with "." as its decimal point.
+                    WorkPerformedNode.SetAttribute("rate", Val(Daldavo.m_objCommon.LocalSetting.ConvertNumericToISO(txtUnitCost.Text)).ToString(Globalization.CultureInfo.InvariantCulture))
 
                     WorkPerformedNode.SetAttribute("date", Daldavo.m_objCommon.LocalSetting.ConvertDateToISO(Date.Now.ToString(Daldavo.m_objCommon.LocalSetting.GetShortDateFormat)))
                     WorkPerformedNode.InnerText = cmbContractor.Text

@@ -147,6 +147,7 @@ Public Class frmArchive
             rbtInvoiceNo.Checked = True
             lblSearch.Text = "Invoice Number"
         Catch ex As Exception
+            m_objCommon.General.ReportError("An error occured while listing the archived invoices.")
         End Try
 
     End Sub
@@ -335,6 +336,7 @@ Err_TB:
             browser_window.StartInfo.FileName = path
             browser_window.Start()
         Catch ex As Exception
+            MsgBox("Error while Generate the report")
         End Try
     End Sub
 

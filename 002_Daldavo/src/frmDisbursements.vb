@@ -23,10 +23,11 @@ Public Class frmDisbursements
             cmbType.Items.Clear()
             Dim m_Rs As Integer
             ' Reference data is loaded from the project directory only when it isn't loaded yet;
-            ' if loading fails, the dialog is closed.
+            ' if loading fails, the dialog is closed and the type list stays empty.
             If m_objCommon.General.SystemRefData Is Nothing Then
                 If m_objCommon.General.OpenSysRefData(m_CurrentProjectDirectory) = False Then
                     m_objForm.Disbursements.Close()
+                    Exit Sub
                 End If
             End If
             Dim currentNode As Xml.XmlElement
@@ -144,12 +145,15 @@ Public Class frmDisbursements
             Or InStr(txtGAmount.Text, "-") <> 0 Then
                 amount = 0
             Else
-                ' Otherwise dots and commas are stripped before conversion, so "1.2.3" becomes
-                ' 123.
+                ' Otherwise only the first dot is kept and commas are stripped before conversion,
+                ' so "1.2.3" becomes 1.23. Text that is still no number is left as typed for OK's
+                ' check to refuse.
                 If InStr(txtGAmount.Text, ".") <> 0 Then
-                    txtGAmount.Text = txtGAmount.Text.Replace("." & "", "")
+                    Dim intCharLoc As Integer = txtGAmount.Text.IndexOf(".")
+                    txtGAmount.Text = txtGAmount.Text.Replace("." & "", "").Insert(intCharLoc, ".")
                 End If
                 l_Amt = txtGAmount.Text.Replace("," & "", "")
+                If Not IsNumeric(l_Amt) Then Exit Sub
                 amount = CDbl(l_Amt)
             End If
             ' With this pattern, 1234.5 shows as "1,234.50" and 0.5 as ".50", because the # digits

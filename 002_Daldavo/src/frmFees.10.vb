@@ -27,9 +27,9 @@ Partial Public Class frmFees
         Dim objNodeDetailLevel As Xml.XmlElement
         Try
             ' Reset puts the dialog back to its defaults first. When the AttachedFile node is
-            ' missing, Filter is left at its default.
+            ' missing, or lists no extension, Filter offers all files only.
             diagControl.Reset()
-            diagControl.DefaultExt = "All Files|*.*|"
+            diagControl.Filter = "All Files|*.*"
             objNodeDetailLevel = modVariables.m_objCommon.General.SystemRefData.SelectSingleNode("/systemdefaults/AttachedFile")
             If Not objNodeDetailLevel Is Nothing Then
                 lstDetailLevel = objNodeDetailLevel.ChildNodes.GetEnumerator
@@ -44,8 +44,10 @@ Partial Public Class frmFees
                 ' Every entry appended above ends with "|", so the last one is dropped to keep the
                 ' filter from ending in an empty pair. A node with text "PDF Files" and Extension
                 ' ".pdf" gives "PDF Files|*.pdf|", which trims to "PDF Files|*.pdf".
-                strExtension = strExtension.Remove(Len(strExtension) - 1, 1)
-                diagControl.Filter = "All Files|*.*|" & strExtension
+                If strExtension <> String.Empty Then
+                    strExtension = strExtension.Remove(Len(strExtension) - 1, 1)
+                    diagControl.Filter = "All Files|*.*|" & strExtension
+                End If
             End If
         Catch ex As Exception
             ' The error is raised again with this class and procedure appended to Source. Chained

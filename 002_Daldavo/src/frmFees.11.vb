@@ -231,11 +231,12 @@ Partial Public Class frmFees
                 txtThirdPartyLocalTaxes.Text = txtThirdPartyLocalTaxes.Text.Replace(".", "")
                 txtThirdPartyLocalTaxes.Text = txtThirdPartyLocalTaxes.Text.Insert(intCharLoc, ".")
             End If
-            dblValue = CDbl(txtThirdPartyLocalTaxes.Text.Replace(",", ""))
+            If IsNumeric(txtThirdPartyLocalTaxes.Text.Replace(",", "")) Then dblValue = CDbl(txtThirdPartyLocalTaxes.Text.Replace(",", "")) Else dblValue = Double.NaN
         End If
         ' With this format, zero shows as ".00" with no leading digit, and 1234.5 shows as
         ' "1,234.50". The group and decimal marks follow the current culture.
-        txtThirdPartyLocalTaxes.Text = dblValue.ToString("###,###,###.00")
+        ' Text that is no number even then is left as typed, so the check below refuses it.
+        If Not Double.IsNaN(dblValue) Then txtThirdPartyLocalTaxes.Text = dblValue.ToString("###,###,###.00")
 
         If IsNumeric(txtThirdPartyLocalTaxes.Text) Then
             ' Multiply runs only after the text has been normalised and reformatted. The
@@ -265,9 +266,10 @@ Partial Public Class frmFees
                 txtCorresTotalVAT.Text = txtCorresTotalVAT.Text.Replace(".", "")
                 txtCorresTotalVAT.Text = txtCorresTotalVAT.Text.Insert(intCharLoc, ".")
             End If
-            dblValue = CDbl(txtCorresTotalVAT.Text.Replace(",", ""))
+            If IsNumeric(txtCorresTotalVAT.Text.Replace(",", "")) Then dblValue = CDbl(txtCorresTotalVAT.Text.Replace(",", "")) Else dblValue = Double.NaN
         End If
-        txtCorresTotalVAT.Text = dblValue.ToString("###,###,###.00")
+        ' Text that is no number even then is left as typed, so the check below refuses it.
+        If Not Double.IsNaN(dblValue) Then txtCorresTotalVAT.Text = dblValue.ToString("###,###,###.00")
 
         If IsNumeric(txtCorresTotalVAT.Text) Then
             ' The correspondent VAT box passes 1 to Multiply.
@@ -357,9 +359,10 @@ Partial Public Class frmFees
                 txtThirdPartyVATNumber.Text = txtThirdPartyVATNumber.Text.Replace(".", "")
                 txtThirdPartyVATNumber.Text = txtThirdPartyVATNumber.Text.Insert(intCharLoc, ".")
             End If
-            dblValue = CDbl(txtThirdPartyVATNumber.Text.Replace(",", ""))
+            If IsNumeric(txtThirdPartyVATNumber.Text.Replace(",", "")) Then dblValue = CDbl(txtThirdPartyVATNumber.Text.Replace(",", "")) Else dblValue = Double.NaN
         End If
-        txtThirdPartyVATNumber.Text = dblValue.ToString("###,###,###.00")
+        ' Text that is no number even then is left as typed, so the check below refuses it.
+        If Not Double.IsNaN(dblValue) Then txtThirdPartyVATNumber.Text = dblValue.ToString("###,###,###.00")
 
         If IsNumeric(txtThirdPartyVATNumber.Text) Then
             Multiply(0)

@@ -162,7 +162,8 @@ Partial Public Class frmFees
     End Sub
 
     ''' <summary>
-    ''' Writes the transformed page to result.html, replacing any earlier preview.
+    ''' Writes the transformed page to result.html, replacing any earlier preview. A failure is
+    ''' raised to the caller, which reports it and opens no page.
     ''' </summary>
     Public Sub Transform(ByVal sXmlPath As String, ByVal sXslPath As String)
         Try
@@ -180,10 +181,11 @@ Partial Public Class frmFees
             xslt.Load(sXslPath)
 
             ' Transform the file.
-            Dim myWriter As New XmlTextWriter("result.html", System.Text.Encoding.Unicode)
-            xslt.Transform(myXPathDoc, Nothing, myWriter)
-            myWriter.Close()
+            Using myWriter As New XmlTextWriter("result.html", System.Text.Encoding.Unicode)
+                xslt.Transform(myXPathDoc, Nothing, myWriter)
+            End Using
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 #End Region

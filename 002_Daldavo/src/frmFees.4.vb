@@ -111,10 +111,10 @@ Partial Public Class frmFees
     Private Sub CheckTab()
         btnPrevious.Enabled = True
         btnNext.Enabled = True
-        If (TabFee.TabCount = 5) Then
+        If (TabFee.SelectedIndex = TabFee.TabCount - 1) Then
             btnNext.Enabled = False
         End If
-        If TabFee.TabCount = 0 Then
+        If TabFee.SelectedIndex = 0 Then
             btnPrevious.Enabled = False
         End If
     End Sub

@@ -253,8 +253,9 @@ Partial Public Class frmFees
 
             End With
 
-            ' This block sits outside the Columns.Count check above, so it runs even on an empty
-            ' grid and needs an AdjustmentAmount column to exist there.
+            ' This block sits outside the Columns.Count check above, so it runs only while the
+            ' grid has an AdjustmentAmount column.
+            If dgvCorresFees.Columns.Contains("AdjustmentAmount") Then
             With dgvCorresFees.Columns("AdjustmentAmount")
                 .HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -265,6 +266,7 @@ Partial Public Class frmFees
                 ' in the grid without being shown.
                 .Visible = False
             End With
+            End If
 
 
             With dgvCorresDisburse

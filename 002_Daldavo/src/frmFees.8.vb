@@ -409,7 +409,7 @@ Partial Public Class frmFees
 
             ' Matches on the ContactName attribute. Repeated saves for the same contact therefore
             ' update one entry rather than adding duplicates.
-            ndeClub = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/clublist/club[@ContactName= " & """" & cmbInvToContactName.Text & """" & "]")
+            ndeClub = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/clublist/club[@ContactName= " & frmAddFees.XPathLiteral(cmbInvToContactName.Text) & "]")
             ' An empty contact name writes nothing to refdata.
             If cmbInvToContactName.Text = "" Then Exit Sub
             If ndeClub Is Nothing Then
@@ -444,7 +444,7 @@ Partial Public Class frmFees
             Dim elmFrom As System.Xml.XmlElement
             Dim ndeFrom As System.Xml.XmlNode
 
-            ndeFrom = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/InvoiceFromCompany_List/InvoiceFromCompany[@name= " & """" & cmbInvFromName.Text & """" & "]")
+            ndeFrom = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/InvoiceFromCompany_List/InvoiceFromCompany[@name= " & frmAddFees.XPathLiteral(cmbInvFromName.Text) & "]")
             ' An empty company name writes nothing.
             If cmbInvFromName.Text = "" Then Exit Sub
             If ndeFrom Is Nothing Then
@@ -486,7 +486,7 @@ Partial Public Class frmFees
 
 
             ' this keeps the refdata file updated with the full list of daldavo from names
-            ndeFrom = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/invoicefrom/from[@ContactNamea= " & """" & cmbInvFromContactName.Text & """" & "]")
+            ndeFrom = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/invoicefrom/from[@ContactNamea= " & frmAddFees.XPathLiteral(cmbInvFromContactName.Text) & "]")
             ' An empty contact name writes nothing.
             If cmbInvFromContactName.Text = "" Then Exit Sub
 

@@ -17,8 +17,8 @@ Partial Public Class frmFees
             Dim bExists As Boolean
             Dim newMem As XmlElement
             Dim xe As XmlNode
-            Dim pnode = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/memberlist/member[@name= """ & _
-               cmbInvTo.Text & """]")
+            Dim pnode = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/memberlist/member[@name= " & _
+               frmAddFees.XPathLiteral(cmbInvTo.Text) & "]")
             If cmbInvTo.Text = "" Then Exit Sub
             If pnode Is Nothing Then
                 newMem = m_objCommon.General.refdata.CreateElement("member")
@@ -52,8 +52,8 @@ Partial Public Class frmFees
 
         Try
             Dim newCtc As XmlElement
-            Dim ctcNode = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/PayeeName_List/PayeeName[@name= """ & _
-               cmbPayeeName.Text & """]")
+            Dim ctcNode = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/PayeeName_List/PayeeName[@name= " & _
+               frmAddFees.XPathLiteral(cmbPayeeName.Text) & "]")
             If cmbPayeeName.Text = "" Then Exit Sub
             If ctcNode Is Nothing Then
                 newCtc = m_objCommon.General.refdata.CreateElement("PayeeName")
@@ -80,8 +80,8 @@ Partial Public Class frmFees
 
         Try
             Dim NewAcc As XmlElement
-            Dim AccNode = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/BankName_List/BankName[@Accname= """ & _
-               cmbRemitAccName.Text & """]")
+            Dim AccNode = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/BankName_List/BankName[@Accname= " & _
+               frmAddFees.XPathLiteral(cmbRemitAccName.Text) & "]")
             If cmbRemitAccName.Text = "" Then Exit Sub
             If AccNode Is Nothing Then
                 NewAcc = m_objCommon.General.refdata.CreateElement("BankName")
@@ -179,10 +179,11 @@ Partial Public Class frmFees
                 txtCorresLocalTax.Text = txtCorresLocalTax.Text.Replace(".", "")
                 txtCorresLocalTax.Text = txtCorresLocalTax.Text.Insert(strFromSepIndex, ".")
             End If
-            convDouble = CDbl(txtCorresLocalTax.Text.Replace(",", String.Empty))
+            If IsNumeric(txtCorresLocalTax.Text.Replace(",", String.Empty)) Then convDouble = CDbl(txtCorresLocalTax.Text.Replace(",", String.Empty)) Else convDouble = Double.NaN
         End If
 
-        txtCorresLocalTax.Text = convDouble.ToString("###,###,###.00")
+        ' Text that is no number even then is left as typed, so the check below refuses it.
+        If Not Double.IsNaN(convDouble) Then txtCorresLocalTax.Text = convDouble.ToString("###,###,###.00")
 
         If IsNumeric(txtCorresLocalTax.Text) Then
             Multiply(1)

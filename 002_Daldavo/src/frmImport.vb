@@ -116,8 +116,8 @@ Public Class frmImport
     ''' </summary>
     Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
         Dim bTransformXML As Boolean = False
-        ' Any exception ends the click silently and the form stays open, because the Catch below
-        ' is empty.
+        ' Any exception ends the click with a message from the Catch below, and the form stays
+        ' open.
         Try
             m_strLedesFile = txtLedesFile.Text
             Dim CurrencyValue As String
@@ -129,7 +129,7 @@ Public Class frmImport
             Else
                 ' Keeps the text from the first "(" and strips every parenthesis: "Abc (7)" gives
                 ' "7", and "A (B) x" gives "B x". Text without "(" makes Substring(-1) throw,
-                ' which ends the click with no message.
+                ' which ends the click with the message below.
                 currencystartpos = CurrencyValue.IndexOf("(")
                 CurrencyValue = CurrencyValue.Substring(currencystartpos)
                 CurrencyValue = CurrencyValue.Replace("(", "")
@@ -173,7 +173,7 @@ Public Class frmImport
 
 
         Catch ex As Exception
-
+            m_objCommon.General.ReportError("An error occured while importing the Ledes file.")
         End Try
 
     End Sub
@@ -364,6 +364,7 @@ Public Class frmImport
             writer.Close()
             mailStream = New StreamReader(CreateSecPath)
             transformedXML = mailStream.ReadToEnd()
+            mailStream.Close()
 
             ' ReadToEnd returns an empty string rather than Nothing. Empty output reaches n.Load
             ' below and fails there.
@@ -396,11 +397,11 @@ Public Class frmImport
                     End If
                     Dim p As XmlElement = promptinvoice.ChildNodes(3).ChildNodes(0)
 
-                    ' One child with a "--" date empties the whole container, every child and
-                    ' attribute, not only that child.
-                    For Each x As XmlNode In p.ChildNodes
+                    ' A child with a "--" date is removed, and only that child. The loop runs over
+                    ' a copy of the list, so a removal does not end it early.
+                    For Each x As XmlNode In p.ChildNodes.Cast(Of XmlNode)().ToList()
                         If x.Attributes("date").Value = "--" Then
-                            p.RemoveAll()
+                            p.RemoveChild(x)
                         End If
                     Next
                     Dim _TotalTimeTkvalue As Double = 0.0
@@ -550,14 +551,18 @@ Public Class frmImport
             'Convert the csv file to raw xml
             csvdoc = ConvertFileToRawXml(csvPath)
 
-            ' Nothing here covers every failure inside ConvertFileToRawXml. The method then
-            ' returns Nothing, which btnImport_Click treats like "Error".
+            ' ConvertFileToRawXml raises its failures to the Catch below. Nothing here means a line
+            ' item whose amount does not match its total; the method then says so and returns
+            ' Nothing, which btnImport_Click treats like "Error".
             If Not csvdoc Is Nothing Then
                 sOutputFilePath = IO.Path.Combine(IO.Path.GetTempPath, _
                  IO.Path.GetTempFileName + ".xml")
 
                 'Save The raw xml to the temp directory
                 csvdoc.Save(sOutputFilePath)
+            Else
+                MsgBox("A line item amount does not match its units, rate and adjustment. " & vbCrLf & _
+                       "Please retry import after fixing this data error.", MsgBoxStyle.OkOnly, "Ledes File Parse Error")
             End If
 
             Return sOutputFilePath
@@ -611,8 +616,8 @@ Public Class frmImport
             End If
             System.IO.File.Copy(sFilePath, sTempCsvPath)
 
-            ' Only these extensions are parsed; anything else throws, which the Catch turns into
-            ' Nothing.
+            ' Only these extensions are parsed; anything else throws, and the Catch raises it on to
+            ' ConvertCSVtoXML, which reports the parse error.
             Select Case LCase(sExt)
                 Case ".csv", ".txt", ".doc", ".xls"
                     'convert any text-like file or spreadsheet derived from csv format
@@ -622,6 +627,7 @@ Public Class frmImport
             End Select
 
         Catch ex As Exception
+            Throw
         Finally
             Try
                 If System.IO.File.Exists(sTempCsvPath) Then
@@ -1172,12 +1178,12 @@ Public Class frmImport
                 cocounselNode.Attributes("vendor").Value = String.Empty
                 For Each fragmatter As XmlElement In featureMatterInfoNode.ChildNodes
                     If fragmatter.Name = "extend_data" Then
-                        For Each fragcocounsel As XmlElement In featureMatterInfoNode.ChildNodes
-                            If fragmatter.Name = "ext_name" Then
-                                fragmatter.InnerText = String.Empty
+                        For Each fragcocounsel As XmlElement In fragmatter.ChildNodes
+                            If fragcocounsel.Name = "ext_name" Then
+                                fragcocounsel.InnerText = String.Empty
                             End If
-                            If fragmatter.Name = "ext_value" Then
-                                fragmatter.InnerText = String.Empty
+                            If fragcocounsel.Name = "ext_value" Then
+                                fragcocounsel.InnerText = String.Empty
                             End If
                         Next
                     End If
@@ -1328,8 +1334,10 @@ Public Class frmImport
                             End If
                             Dim c As Double
                             c = UnitAmount * rateAmount + FeeAmount
-                            If c <> TotalAmount Then
-                                ISAmountcorrect = True
+                            ' Compared to the cent, so a rate times hours that a Double can't hold
+                            ' exactly still matches its line total.
+                            If Math.Round(c, 2) <> TotalAmount Then
+                                ISAmountcorrect = False
                             End If
                             ' A fee line with no unit cost gets its charge slot emptied. RemoveAll
                             ' keeps the element with a full end tag, so it serializes as
@@ -1683,11 +1691,12 @@ Public Class frmImport
     End Function
 
     ''' <summary>
-    ''' Turns the "~~" marker set in ConvertCsvFile back into a double quote.
+    ''' Turns the "~~~" and "~~" markers set in ConvertCsvFile back into two single quotes and a
+    ''' double quote, the longer marker first.
     ''' </summary>
     Private Function Replacequotes(ByVal xmlstring As String) As String
-        xmlstring = xmlstring.Replace("~~", """")
         xmlstring = xmlstring.Replace("~~~", "''")
+        xmlstring = xmlstring.Replace("~~", """")
         Replacequotes = xmlstring
 
     End Function
@@ -1811,12 +1820,12 @@ Public Class frmImport
                 For Each fragmatter As XmlElement In featureMatterInfoNode.ChildNodes
 
                     If fragmatter.Name = "extend_data" Then
-                        For Each fragcocounsel As XmlElement In featureMatterInfoNode.ChildNodes
-                            If fragmatter.Name = "ext_name" Then
-                                fragmatter.InnerText = String.Empty
+                        For Each fragcocounsel As XmlElement In fragmatter.ChildNodes
+                            If fragcocounsel.Name = "ext_name" Then
+                                fragcocounsel.InnerText = String.Empty
                             End If
-                            If fragmatter.Name = "ext_value" Then
-                                fragmatter.InnerText = String.Empty
+                            If fragcocounsel.Name = "ext_value" Then
+                                fragcocounsel.InnerText = String.Empty
                             End If
                         Next
                     End If
@@ -1955,8 +1964,10 @@ Public Class frmImport
                             End If
                             Dim c As Double
                             c = UnitAmount * rateAmount + FeeAmount
-                            If c <> TotalAmount Then
-                                ISAmountcorrect = True
+                            ' Compared to the cent, so a rate times hours that a Double can't hold
+                            ' exactly still matches its line total.
+                            If Math.Round(c, 2) <> TotalAmount Then
+                                ISAmountcorrect = False
                             End If
                             If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
 

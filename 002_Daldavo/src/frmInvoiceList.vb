@@ -776,7 +776,8 @@ Public Class frmInvoiceList
         End If
       Else
         ' A False from HttpWebResponseAvailable is reported as an authentication problem, whatever
-        ' the exception was.
+        ' the exception was, and fails the check so nothing is uploaded.
+        blnResult = False
         MsgBox("Your username and/or password were not recognized by the server or your account is locked.  Please try again." & Environment.NewLine & Environment.NewLine _
              & "If the problem persists, you can unlock your account using the 'Forgot Password' facility, via the 'Log on to my data' link, on the web site http://www.invoiceportal.example.", _
              MsgBoxStyle.Exclamation, "Authentication Error")
@@ -786,7 +787,8 @@ Public Class frmInvoiceList
       Exit Try
     Catch e As WebException
       ' With a response, the HTTP status is shown; without one, a generic message is shown. Either
-      ' way blnResult is left as it was.
+      ' way the check fails.
+      blnResult = False
       If e.Response IsNot Nothing Then
         Dim htpResponse As HttpWebResponse = Nothing
         Try

@@ -30,8 +30,8 @@ Public Class frmMain
     Private m_strCurrentProjectDirectory As String
 
     ''' <summary>
-    ''' Every step sits in one Try with an empty Catch. A failure skips the remaining steps with no
-    ''' message, and the form still shows.
+    ''' Every step sits in one Try. A failure skips the remaining steps and is reported, and the form
+    ''' still shows.
     ''' </summary>
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         m_objForm = New clsFormObjects
@@ -99,7 +99,7 @@ Public Class frmMain
 
             tabCtrlDaldavo.BackColor = Color.CadetBlue
         Catch ex As Exception
-
+            m_objCommon.General.ReportError("An error occured while starting the program.")
         End Try
     End Sub
 
@@ -981,9 +981,8 @@ Public Class frmMain
             System.IO.File.Create(strHtml).Close() 'Creating FileStream
         End If
         Try
-            ' Transform catches its own errors, so this Catch only sees a failure to start the
-            ' viewer. After a failed transform the viewer still opens whatever TempPage.html
-            ' holds.
+            ' A failed transform or a failure to start the viewer both end in this Catch, so no
+            ' stale TempPage.html is opened.
             Transform(xmlPath, strXsl, strHtml)
             ' Shell execute opens the page in the program associated with .html files.
             p.StartInfo.UseShellExecute = True
@@ -1012,14 +1011,15 @@ Public Class frmMain
             xslt.Load(sXslPath)
 
             '' Transform the file 
-            Dim writer As New XmlTextWriter(htmlFilePath, System.Text.Encoding.Unicode)
             ' The report is written as UTF-16 through the XmlTextWriter, and no XSLT arguments are
-            ' passed.
-            xslt.Transform(doc, Nothing, writer)
-            writer.Close()
+            ' passed. The writer is closed even when the transform fails.
+            Using writer As New XmlTextWriter(htmlFilePath, System.Text.Encoding.Unicode)
+                xslt.Transform(doc, Nothing, writer)
+            End Using
 
         Catch ex As Exception
-
+            ' Raised to the caller, which reports it and opens no page.
+            Throw
         End Try
     End Sub
 

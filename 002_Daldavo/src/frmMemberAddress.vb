@@ -12,6 +12,14 @@ Public Class frmMemberAddress
     ''' </summary>
     Public Sub initForm(ByVal caption As String, ByVal invoic As System.Xml.XmlDocument, ByVal number As String, ByVal objInvoice As BL.clsInvoice, ByVal oldname As String, ByVal CurrentProjectDirectory As String)
         m_strCurrentProjectDirectory = CurrentProjectDirectory
+        ' The form is reused: each opening starts unchanged and with empty boxes, so a name that is
+        ' neither listed nor the invoice's own shows no earlier member's address.
+        m_bolChange = False
+        txtAddress.Clear()
+        txtAddressLineOne.Clear()
+        txtAddressLineTwo.Clear()
+        txtAddressLineThree.Clear()
+        txtVatNumber.Clear()
         LoadMembers()
         m_objInvoice = objInvoice
         m_strCaption = oldname

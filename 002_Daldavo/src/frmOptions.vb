@@ -47,15 +47,15 @@ Public Class frmOptions
             If m_objCommon.General.OpenRefData(m_strCurrentProjectDirectory) Then
                 Dim xmlChildnode As XmlElement
                 m_objCommon.General.refdata = m_objCommon.General.refdata
-                ' The loop variable is typed XmlElement, so a comment or text node among the
-                ' children throws, and the silent Catch skips everything after it.
-                For Each xmlChildnode In m_objCommon.General.refdata.DocumentElement.ChildNodes
+                ' Only the element children are read, so a comment or text node among them is
+                ' passed over.
+                For Each xmlChildnode In m_objCommon.General.refdata.DocumentElement.SelectNodes("*")
                     ' These bookkeeping nodes are never offered for editing. GetAttribute returns
-                    ' an empty string for a missing attribute, so every other element adds an
-                    ' entry, possibly an empty one.
+                    ' an empty string for a missing attribute, so only elements with an alias add
+                    ' an entry.
                     If xmlChildnode.Name = "SupplierLastUsed" Or xmlChildnode.Name = "BankLastUsed" Or xmlChildnode.Name = "PayeeLastUsed" Or xmlChildnode.Name = "CurrencyLastUsed" Or xmlChildnode.Name = "clublist" Or xmlChildnode.Name = "invoicefrom" Then
 
-                    ElseIf xmlChildnode.GetAttribute("alias").ToString IsNot Nothing Then
+                    ElseIf xmlChildnode.GetAttribute("alias") <> String.Empty Then
                         cmbEditMyRef.Items.Add(xmlChildnode.GetAttribute("alias").ToString)
                     End If
                 Next
@@ -65,10 +65,9 @@ Public Class frmOptions
                 m_objCommon.General.SystemRefData = m_objCommon.General.SystemRefData
 
             End If
-            ' This throws when no alias was added, and the Catch then skips SortProxy, About and
-            ' the list fill. Setting index 0 on the cleared combo also raises
+            ' Skipped when no alias was added. Setting index 0 on the cleared combo also raises
             ' SelectedIndexChanged, so the list is filled here and again below.
-            cmbEditMyRef.SelectedIndex = 0
+            If cmbEditMyRef.Items.Count > 0 Then cmbEditMyRef.SelectedIndex = 0
 
             SortProxy()
 
@@ -283,11 +282,12 @@ Public Class frmOptions
     '
     '**************************************************************************/
     Private Sub btnMore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMore.Click
-        ' Needs objVersion from About, or the version line throws.
+        ' Needs objVersion from About, which runs here too if initForm stopped before it.
+        If objVersion Is Nothing Then About()
         Dim frmSpl As New frmSplash
         frmSpl.lblVersion.Text = "Version:" & objVersion.CurrentDescription
-        frmSpl.Show()
         frmSpl.StartPosition = FormStartPosition.CenterScreen
+        frmSpl.Show()
     End Sub
 
     '========================================================================================
@@ -304,17 +304,17 @@ Public Class frmOptions
         Dim myProcessStartInfo As System.Diagnostics.ProcessStartInfo
         Dim strUrlPath As String
         Try
-            ' A missing onlinehelp node throws, and nothing opens, without a message.
+            ' A missing onlinehelp node throws, and nothing opens but the message below.
             xn = m_objCommon.General.SystemRefData.SelectSingleNode("/systemdefaults/onlinehelp")
             strUrlPath = xn.InnerText
             myProcessStartInfo = New System.Diagnostics.ProcessStartInfo("iexplore.exe", strUrlPath)
             myProcess.StartInfo = myProcessStartInfo
             myProcess.Start()
-            ' Blocks this handler, and so the form, until the started browser process exits; the
-            ' repository button does not wait.
-            myProcess.WaitForExit()
+            ' The browser is left to run on its own, as the repository button leaves it, so the
+            ' form keeps responding.
+            myProcess.Dispose()
         Catch ex As Exception
-
+            m_objCommon.General.ReportError("An error occured while opening the online help.")
         End Try
 
 

@@ -45,9 +45,9 @@ Public Class frmSplash
             psi = New ProcessStartInfo("iexplore.exe", szCmdLine)
             proc.StartInfo = psi
             proc.Start()
-            ' Waits on the UI thread, so the welcome screen stops responding until the browser
-            ' exits; any start failure is swallowed below.
-            proc.WaitForExit()
+            ' The browser is left to run on its own, so the welcome screen keeps responding; any
+            ' start failure is swallowed below.
+            proc.Dispose()
         Catch ex As Exception
         End Try
 

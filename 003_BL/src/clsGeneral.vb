@@ -170,11 +170,13 @@ Public Class clsGeneral
             OpenRefData = True
 
             ' Loaded only once per instance. Later calls return True without rereading, even with
-            ' a different directory.
+            ' a different directory. The document is kept only once it has loaded, so a call after
+            ' a failed one tries again.
             If refdata Is Nothing Then
-                refdata = New XmlDocument
+                Dim objDocument As New XmlDocument
                 If File.Exists(CurrentProjectDirectory & "\Data\Lookup\refdata.xml") Then
-                    refdata.Load(CurrentProjectDirectory & "\Data\Lookup\refdata.xml")
+                    objDocument.Load(CurrentProjectDirectory & "\Data\Lookup\refdata.xml")
+                    refdata = objDocument
                     OpenRefData = True
                     Exit Function
                 Else
@@ -194,11 +196,13 @@ Public Class clsGeneral
             OpenSysRefData = True
 
             ' Loaded only once per instance. Later calls return True without rereading, even with
-            ' a different directory.
+            ' a different directory. The document is kept only once it has loaded, so a call after
+            ' a failed one tries again.
             If SystemRefData Is Nothing Then
-                SystemRefData = New XmlDocument
+                Dim objDocument As New XmlDocument
                 If File.Exists(CurrentProjectDirectory & "\Data\Lookup\SystemRefData.xml") Then
-                    SystemRefData.Load(CurrentProjectDirectory & "\Data\Lookup\SystemRefData.xml")
+                    objDocument.Load(CurrentProjectDirectory & "\Data\Lookup\SystemRefData.xml")
+                    SystemRefData = objDocument
                     OpenSysRefData = True
                     Exit Function
                 Else
@@ -398,8 +402,9 @@ Public Class clsGeneral
 
         strTempString = MainString
 
-        ' A find text equal to the whole string leaves it unchanged instead of replacing it.
-        If FindText = MainString Then Return MainString
+        ' A find text equal to the whole string, or an empty one, leaves it unchanged instead of
+        ' replacing it.
+        If FindText = MainString Or FindText = "" Then Return MainString
 
         ReplaceText = ""
 

@@ -44,8 +44,8 @@ Public Class clsHttpRequest
     ' ******************* Private variables ***********************
 	Private m_lTimeout As Long = 2000000000
 	''' <summary>
-	''' Written only by GetResponse. After a failed request it still holds the previous request's
-	''' body.
+	''' Cleared when a request starts and filled by GetResponse, so after a failed request it is
+	''' empty.
 	''' </summary>
 	Private m_sResponse As String = ""
 	Private m_sContentType As String = "text/xml"
@@ -149,7 +149,7 @@ Public Class clsHttpRequest
 
     Public Sub Post(ByVal sHost As String, ByVal bSecure As Boolean, ByVal sPage As String, Optional ByVal sUserID As String = "", Optional ByVal sPassword As String = "")
         Try
-            SendReceive(sHost, 80, bSecure, sPage, True, sUserID, sPassword)
+            SendReceive(sHost, IIf(bSecure, 443, 80), bSecure, sPage, True, sUserID, sPassword)
         Catch ex As System.Exception
             Err.Raise(Err.Number, TypeName(Me) & "::HTTPPost -> " & Err.Source, Err.Description)
         End Try
@@ -157,7 +157,7 @@ Public Class clsHttpRequest
 
     Public Sub HTTPGet(ByVal sHost As String, ByVal bSecure As Boolean, ByVal sPage As String, Optional ByVal sUserID As String = "", Optional ByVal sPassword As String = "")
         Try
-            SendReceive(sHost, 80, bSecure, sPage, False, sUserID, sPassword)
+            SendReceive(sHost, IIf(bSecure, 443, 80), bSecure, sPage, False, sUserID, sPassword)
         Catch ex As System.Exception
             Err.Raise(Err.Number, TypeName(Me) & "::HTTPGet -> " & Err.Source, Err.Description)
         End Try
@@ -172,13 +172,12 @@ Public Class clsHttpRequest
         Dim hHttpSession, hHttpRequest, hInternet, lSecurity, lRetVal As Long
         Dim sStatus As String
         sStatus = String.Empty
-        ' Pads the buffer to 255 spaces so HttpQueryInfo has room to write the status. Its length,
-        ' 255, is passed as the buffer size.
-        sStatus = String.Format("{0,-255}", sStatus)
         Dim sHeader As String
         Dim lStatus As Integer
 
         Try
+            ' A failed request leaves no earlier response behind for the caller to read.
+            m_sResponse = ""
             ' Raises when no connection can be made. The Catch below shows that error.
             CheckConnection(bSecure, sHost)
 
@@ -197,9 +196,10 @@ Public Class clsHttpRequest
                 Exit Sub
             End If
             ' Sets all options.
-            InternetSetOption(hInternet, INTERNET_OPTION_CONNECT_TIMEOUT, CStr(m_lTimeout), Len(m_lTimeout))
-            InternetSetOption(hInternet, INTERNET_OPTION_RECEIVE_TIMEOUT, CStr(m_lTimeout), Len(m_lTimeout))
-            InternetSetOption(hInternet, INTERNET_OPTION_SEND_TIMEOUT, CStr(m_lTimeout), Len(m_lTimeout))
+            ' Each timeout is a DWORD in milliseconds, passed by reference with its size of 4.
+            InternetSetOption(hInternet, INTERNET_OPTION_CONNECT_TIMEOUT, CInt(m_lTimeout), 4)
+            InternetSetOption(hInternet, INTERNET_OPTION_RECEIVE_TIMEOUT, CInt(m_lTimeout), 4)
+            InternetSetOption(hInternet, INTERNET_OPTION_SEND_TIMEOUT, CInt(m_lTimeout), 4)
 
             ' Credentials go to InternetConnect only when a user ID is given. Otherwise null
             ' strings are passed.
@@ -251,9 +251,13 @@ Public Class clsHttpRequest
 
                 If lRetVal = 0 Then
                     MsgBox("HttpSendRequest failed", , "Send")
-                    GoTo ExitPost
+                    GoTo ExitSub
                 End If
 
+                ' Pads the buffer to 255 spaces so HttpQueryInfo has room to write the status. It
+                ' is padded again on each pass, since the status read below shortens it. Its
+                ' length, 255, is passed as the buffer size.
+                sStatus = String.Format("{0,-255}", String.Empty)
                 lRetVal = HttpQueryInfo(hHttpRequest, HTTP_QUERY_STATUS_CODE, sStatus, Len(sStatus), 0)
 
                 If lRetVal = 0 Then
@@ -353,23 +357,23 @@ ExitOpen:
     ''' A failed read raises with the Windows error code.
     ''' </summary>
     Private Sub GetResponse(ByVal lRequest As Long)
-        Dim lBytesRead As Long
-        Dim sBuffer As String
+        Dim lBytesRead As Integer
+        Dim abBuffer(4095) As Byte
         Dim bDoLoop, bRet As Boolean
 
 
         ' Cleared so the result holds only this response.
         m_sResponse = ""
         Do While bDoLoop = False
-            sBuffer = vbNullString
-            bRet = InternetReadFile(lRequest, sBuffer, Len(sBuffer), lBytesRead)
+            ' WinINet fills the buffer and writes the count of bytes it read into lBytesRead.
+            bRet = InternetReadFile(lRequest, abBuffer, abBuffer.Length, lBytesRead)
 
             If bRet = False Then
-                Err.Raise(GetLastError(), , "InternetReadFile failed")
+                Err.Raise(Marshal.GetLastWin32Error(), , "InternetReadFile failed")
 
             Else
-                ' Only the first lBytesRead characters of the buffer are data.
-                m_sResponse = m_sResponse & Left(sBuffer, lBytesRead)
+                ' Only the first lBytesRead bytes of the buffer are data.
+                m_sResponse = m_sResponse & System.Text.Encoding.Default.GetString(abBuffer, 0, lBytesRead)
                 bDoLoop = (lBytesRead = 0)
             End If
         Loop
@@ -472,15 +476,16 @@ ExitOpen:
         Case 12002
             GetErr = "The request has timed out."
         Case 12003
-            Dim sMsg As String
-            Dim lLen As Long
+            Dim sMsg As System.Text.StringBuilder
+            Dim lLen As Integer
+            Dim lError As Integer
             ' A 256-character buffer for the server's extended error text. Its length is passed as
-            ' the size.
-            sMsg = Space(256)
-            lLen = Len(sMsg)
+            ' the size; WinINet writes the error code and the text's length back by reference.
+            sMsg = New System.Text.StringBuilder(256)
+            lLen = sMsg.Capacity
             ' 12003 asks WinINet for the text the server sent with the error.
-            If InternetGetLastResponseInfo(lErrorCode, sMsg, lLen) Then
-                GetErr = NullTerminatedToVB(sMsg)
+            If InternetGetLastResponseInfo(lError, sMsg, lLen) Then
+                GetErr = NullTerminatedToVB(sMsg.ToString())
             Else
                 GetErr = "Extended error returned from server."
             End If
@@ -578,7 +583,7 @@ ExitOpen:
     ByVal lAccessType As Integer, ByVal sProxyName As String, ByVal sProxyBypass As String, ByVal lFlags As Integer) As Integer
     End Function
     <DllImport("wininet.dll", EntryPoint:="InternetSetOption")> _
-    Private Shared Function InternetSetOption(ByVal hInternet As Integer, ByVal dwOption As Integer, ByVal lpBuffer As String, ByVal dwBufferLength As Integer) As Integer
+    Private Shared Function InternetSetOption(ByVal hInternet As Integer, ByVal dwOption As Integer, ByRef lpBuffer As Integer, ByVal dwBufferLength As Integer) As Integer
     End Function
     <DllImport("wininet.dll", EntryPoint:="InternetConnect")> _
     Private Shared Function InternetConnect(ByVal hInternetSession As Integer, ByVal sServerName As String, ByVal nServerPort As Integer, ByVal sUsername As String, ByVal sPassword As String, ByVal lService As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
@@ -603,10 +608,10 @@ ExitOpen:
     Private Shared Function InternetSetOptionStr(ByVal hInternet As Integer, ByVal lOption As Integer, ByVal sBuffer As String, ByVal lBufferLength As Integer) As Integer
     End Function
     <DllImport("wininet.dll", EntryPoint:="InternetGetLastResponseInfo")> _
-    Private Shared Function InternetGetLastResponseInfo(ByVal lpdwError As Integer, ByVal lpszBuffer As String, ByVal lpdwBufferLength As Integer) As Integer
+    Private Shared Function InternetGetLastResponseInfo(ByRef lpdwError As Integer, ByVal lpszBuffer As System.Text.StringBuilder, ByRef lpdwBufferLength As Integer) As Integer
     End Function
-    <DllImport("wininet.dll", EntryPoint:="InternetReadFile")> _
-    Private Shared Function InternetReadFile(ByVal hFile As Integer, ByVal sBuffer As String, ByVal lNumBytesToRead As Integer, ByVal lNumberOfBytesRead As Integer) As Integer
+    <DllImport("wininet.dll", EntryPoint:="InternetReadFile", SetLastError:=True)> _
+    Private Shared Function InternetReadFile(ByVal hFile As Integer, <Out()> ByVal sBuffer As Byte(), ByVal lNumBytesToRead As Integer, ByRef lNumberOfBytesRead As Integer) As Integer
     End Function
     <DllImport("wininet.dll", EntryPoint:="InternetCloseHandle")> _
     Private Shared Sub InternetCloseHandle(ByVal hInet As Integer)

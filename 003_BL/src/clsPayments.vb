@@ -85,6 +85,7 @@ Public Class clsPayments
         ' The resulting children are always in the order fees, disbursements, taxes.
         Dim xmlOut As String = fees.OuterXml() + dis.OuterXml() + taxes.OuterXml()
         m_objPayments.InnerXml = xmlOut
+        Return True
 
     End Function
     ''' <summary>

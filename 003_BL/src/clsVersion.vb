@@ -259,7 +259,7 @@ Public Class ClsVersion
 
             xnode = m_objVersion.SelectSingleNode("/version/downloadpath")
 
-            Me.m_strDownloadPath = xnode.Value
+            Me.m_strDownloadPath = xnode.InnerText
 
 
         Catch ex As System.Exception

@@ -45,6 +45,8 @@ Public Class ArchiveTests
             Assert.EndsWith("Please select only one invoice for viewing", run.Answer())
             Tick(run, archive, "INV-1001")
             run.Click(archive.btnPrintPreview)
+            ' The desktop has no viewer for the page here; the page itself is written.
+            Assert.EndsWith("Error while Generate the report", run.Answer())
             ProgramRun.WaitUntil(Function() File.Exists(ProgramRun.DataPath("Lookup", "result.html")))
             ProgramRun.WaitUntil(Function() File.ReadAllText(ProgramRun.DataPath("Lookup", "result.html")).Contains("Invoice INV-1001"))
 

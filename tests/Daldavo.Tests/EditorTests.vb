@@ -40,6 +40,8 @@ Public Class EditorTests
             Dim fees = EditInvoice(run, 0, "INV-1001")
             Assert.Equal("Ocean Star", run.OnUi(Function() fees.txtVesselName.Text))
             Assert.Equal(1, run.OnUi(Function() fees.dgvCorresFees.Rows.Count))
+            ' On the first tab only Next leads on.
+            Assert.Equal({False, True}, run.OnUi(Function() {fees.btnPrevious.Enabled, fees.btnNext.Enabled}))
             run.OnUi(Sub() fees.txtDescription.Text = "Cargo damage survey, second visit")
             Save(run, fees)
             Assert.Equal("Cargo damage survey, second visit", Attr(Outbox("INV-1001"), "/invoice/header/invoiceInformation/@description"))
@@ -90,11 +92,16 @@ Public Class EditorTests
             run.Click(addFees.btnOk)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvCorresFees.Rows.Count) = 2)
             Assert.Equal(100, Val(Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//Contractor_List/ContractorName[@name='Jo Diver']/@rate")))
-            ' Edit it to four hours, then delete the first fee.
+            ' Edit it to four hours, then delete the first fee. A unit of measure left empty is
+            ' refused first.
             PickRow(run, fees.dgvCorresFees, 1)
             run.Click(fees.btnCorresFeesEdit)
             addFees = run.WaitFor(Of frmAddFees)()
+            run.OnUi(Sub() addFees.cmbUnitOfMeasure.Text = "")
+            run.Click(addFees.btnOk)
+            Assert.Equal("Data Validation: Unit of Measure is a mandatory. ", run.Answer())
             run.OnUi(Sub()
+                         addFees.cmbUnitOfMeasure.SelectedIndex = 0
                          addFees.txtQuantity.Text = "4"
                          addFees.txtFeeAmount.Text = "400"
                      End Sub)
@@ -125,7 +132,12 @@ Public Class EditorTests
             PickRow(run, fees.dgvCorresDisburse, 2)
             run.Click(fees.btnCorresDisbDelete)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvCorresDisburse.Rows.Count) = 2)
-            ' Taxes: local tax and VAT make the total taxes.
+            ' Taxes: text that is no number is refused, then local tax and VAT make the total.
+            For Each box In {fees.txtCorresLocalTax, fees.txtCorresTotalVAT, fees.txtThirdPartyLocalTaxes, fees.txtThirdPartyVATNumber}
+                run.TypeInto(box, "1/2", wait:=False)
+                Assert.Equal("Data Validation: Total Local Taxes has to be a numeric. ", run.Answer())
+                ProgramRun.WaitUntil(Function() run.OnUi(Function() box.Text) = "")
+            Next
             run.TypeInto(fees.txtCorresLocalTax, "5")
             run.TypeInto(fees.txtCorresTotalVAT, "15")
             Assert.Equal("20.00", run.OnUi(Function() fees.txtCorresTotalTaxes.Text))
@@ -154,6 +166,29 @@ Public Class EditorTests
             Assert.Equal("Blue Sea Shipping", Attr(Outbox("INV-1001"), "/invoice/header/invoiceTo/member/@name"))
             Assert.Equal("12 Harbour Row", Attr(Outbox("INV-1001"), "/invoice/header/invoiceTo/member/address/@line1"))
             Assert.Equal("EL123456789", Attr(Outbox("INV-1001"), "/invoice/header/invoiceTo/member/@VATNumber"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MemberAddressDialogStartsAfreshEachTimeItOpens()
+        Using run As New ProgramRun(Sub() ProgramRun.Place("INV-1001.xml", "Invoices"))
+            Dim fees = EditInvoice(run, 0, "INV-1001")
+            run.OnUi(Sub() fees.cmbInvTo.SelectedItem = "Blue Sea Shipping")
+            run.Click(fees.btnAddress)
+            Dim member = run.WaitFor(Of frmMemberAddress)()
+            run.Click(member.btnOk)
+            run.WaitClosed(member)
+            ' A name not in the list gets empty boxes, not the last member's address.
+            run.OnUi(Sub() fees.cmbInvTo.Text = "Green Fleet")
+            run.Click(fees.btnAddress)
+            member = run.WaitFor(Of frmMemberAddress)()
+            Assert.Equal({"", ""}, run.OnUi(Function() {member.txtAddress.Text, member.txtVatNumber.Text}))
+            ' Another member picked and the window closed: the invoice keeps its name.
+            run.OnUi(Sub() member.cmbTo.SelectedItem = "Blue Sea Shipping")
+            run.OnUi(Sub() member.Close())
+            run.WaitClosed(member)
+            Assert.Equal("Green Fleet", run.OnUi(Function() fees.cmbInvTo.Text))
+            Cancel(run, fees)
         End Using
     End Sub
 

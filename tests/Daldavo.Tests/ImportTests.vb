@@ -78,6 +78,26 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub FeeLineWithoutADateIsDroppedAndTheOthersKept()
+        Using run As New ProgramRun()
+            Dim form = Import(run, "nodate98b.csv", False, "Sterling (GBP)")
+            Assert.Contains("L-601", run.Answer())
+            run.WaitClosed(form)
+            Assert.Equal({500.0}, Amounts(Imported("L-601"), "/invoice/payments/fees/fee/@amount"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LineAmountThatDoesNotMatchItsRateIsReportedAndNothingIsWritten()
+        Using run As New ProgramRun()
+            Dim form = Import(run, "mismatch98b.csv", False, "Sterling (GBP)")
+            Assert.StartsWith("Ledes File Parse Error: A line item amount does not match", run.Answer())
+            run.WaitClosed(form)
+            Assert.Empty(Directory.GetFiles(ProgramRun.DataPath("Imports")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BadInvoiceDateIsReportedAndNothingIsWritten()
         Using run As New ProgramRun()
             Dim form = Import(run, "baddate98b.csv", False, "Sterling (GBP)")

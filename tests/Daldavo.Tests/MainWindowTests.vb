@@ -19,6 +19,18 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub StartThatFailsSaysSo()
+        Dim said = ProgramRun.AnswerAtStart()
+        Using run As New ProgramRun(Sub()
+                                        Dim version = LoadXml(ProgramRun.DataPath("Lookup", "Version.xml"))
+                                        version.DocumentElement.RemoveChild(version.SelectSingleNode("/version/latest"))
+                                        version.Save(ProgramRun.DataPath("Lookup", "Version.xml"))
+                                    End Sub)
+            Assert.StartsWith("Daldavo - Offline: An error occured while starting the program.", said.Result)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefreshListsNewFilesAndSendsUnreadableOnesToReject()
         Using run As New ProgramRun()
             ProgramRun.Place("INV-1001.xml", "Invoices")

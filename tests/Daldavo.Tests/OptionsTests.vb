@@ -14,10 +14,27 @@ Public Class OptionsTests
         run.Click(options.btnOk)
     End Sub
 
+    ''' <summary>Runs the steps with the stand-in browser staying open, as a real one does.</summary>
+    Private Shared Sub WithBrowserLeftOpen(steps As Action)
+        Environment.SetEnvironmentVariable("IEXPLORE_OPEN_SECONDS", "30")
+        Try
+            steps()
+        Finally
+            Environment.SetEnvironmentVariable("IEXPLORE_OPEN_SECONDS", Nothing)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub RefDataEntryRemovedIsGoneFromRefDataWhenTheProgramCloses()
-        Using run As New ProgramRun()
+        ' A comment and a list without an alias among the lists are passed over.
+        Using run As New ProgramRun(Sub()
+                                        Dim refdata = LoadXml(ProgramRun.DataPath("Lookup", "refdata.xml"))
+                                        refdata.DocumentElement.PrependChild(refdata.CreateComment("the user's own lists"))
+                                        refdata.DocumentElement.AppendChild(refdata.CreateElement("notes"))
+                                        refdata.Save(ProgramRun.DataPath("Lookup", "refdata.xml"))
+                                    End Sub)
             Dim options = OpenOptions(run)
+            Assert.Equal("2 -  2.03.01", run.OnUi(Function() options.lblVersion.Text))
             Assert.Equal({"Bank", "Contractors", "Disbursements", "Invoice From Company", "Members", "Payee", "Third Party Contractors"},
                          run.OnUi(Function() options.cmbEditMyRef.Items.Cast(Of String)().OrderBy(Function(n) n).ToArray()))
             run.OnUi(Sub() options.cmbEditMyRef.SelectedItem = "Contractors")
@@ -32,13 +49,47 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub ElementListKeepsItsOwnColoursAndDrawsAnyItem()
+        Using run As New ProgramRun()
+            Dim options = OpenOptions(run)
+            Dim list = options.lstElements
+            Dim parentChanged = 0
+            Dim drawn As Color = Nothing
+            run.OnUi(Sub()
+                         AddHandler list.ParentChanged, Sub() parentChanged += 1
+                         list.BackColor = Color.Beige
+                         list.BorderStyle = BorderStyle.FixedSingle
+                         list.ForeColor = Color.Navy
+                         options.tabEditMyRef.Controls.Remove(list)
+                         options.tabEditMyRef.Controls.Add(list)
+                         ' Items that are no data rows, shown through DisplayMember.
+                         list.Items.Clear()
+                         list.Items.Add(New DictionaryEntry("Sam Carter", 1))
+                         list.DisplayMember = "Key"
+                         Using page As New Bitmap(200, 20), g = Graphics.FromImage(page)
+                             g.Clear(Color.White)
+                             GetType(RadioListBox).GetMethod("OnDrawItem", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {New DrawItemEventArgs(g, list.Font, New Rectangle(0, 0, 200, 20), 0, DrawItemState.None)})
+                             drawn = Enumerable.Range(20, 180).SelectMany(Function(x) Enumerable.Range(0, 20).Select(Function(y) page.GetPixel(x, y))).FirstOrDefault(Function(c) c.ToArgb() = Color.Navy.ToArgb())
+                         End Using
+                     End Sub)
+            Assert.Equal(2, parentChanged)
+            Assert.Equal(Color.Beige, run.OnUi(Function() list.BackColor))
+            Assert.Equal(BorderStyle.FixedSingle, run.OnUi(Function() list.BorderStyle))
+            Assert.Equal(Color.Navy.ToArgb(), drawn.ToArgb())
+            run.Click(options.btnClose)
+            run.WaitClosed(options)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AboutHelpAndProxySettings()
         Using run As New ProgramRun()
             Dim options = OpenOptions(run)
-            Assert.Equal("2 -  2.03.01", run.OnUi(Function() options.lblVersion.Text))
-            run.Click(options.btnOnlineHelp)
-            run.Click(options.btnRepository)
-            ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("http://127.0.0.1:8765/help/") AndAlso ProgramRun.BrowserLog().Contains("http://127.0.0.1:8765" & vbLf))
+            WithBrowserLeftOpen(Sub()
+                                    run.Click(options.btnOnlineHelp)
+                                    run.Click(options.btnRepository)
+                                    ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("http://127.0.0.1:8765/help/") AndAlso ProgramRun.BrowserLog().Contains("http://127.0.0.1:8765" & vbLf))
+                                End Sub)
 
             SaveProxy(run, options, True, "", "3128")
             Assert.Equal("Proxy Address required: Please enter an address for the proxy server.", run.Answer())
@@ -63,10 +114,12 @@ Public Class OptionsTests
             run.Click(options.btnMore)
             Dim splash = run.WaitFor(Of frmSplash)()
             Assert.Equal("Version:2.03.01", run.OnUi(Function() splash.lblVersion.Text))
-            run.FollowLink(splash.lnkdaldavo)
-            ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("www.daldavo.example"))
-            run.ClickOn(splash.lblVersion)
-            ProgramRun.WaitUntil(Function() run.OnUi(Function() splash.IsDisposed OrElse Not splash.Visible))
+            WithBrowserLeftOpen(Sub()
+                                    run.FollowLink(splash.lnkdaldavo)
+                                    ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("www.daldavo.example"))
+                                    run.ClickOn(splash.lblVersion)
+                                    ProgramRun.WaitUntil(Function() run.OnUi(Function() splash.IsDisposed OrElse Not splash.Visible))
+                                End Sub)
             run.Click(options.btnClose)
         End Using
     End Sub

@@ -76,6 +76,8 @@ Public Class PortalTests
             run.WaitClosed(list)
             Assert.Empty(Received("11"))
             Assert.Equal(2, Directory.GetFiles(ProgramRun.DataPath("Invoices")).Length)
+            ' The failed check goes no further: nothing is stamped for the archive.
+            Assert.Equal("0001-01-01", Attr(ProgramRun.DataPath("Invoices", "INV-1001.xml"), "/invoice/@archiveDate"))
 
             list = SendAll(run, "North Mutual")
             LogIn(run, "sam", "harbour1")

@@ -64,14 +64,16 @@ Public NotInheritable Class ProgramRun
                                     End Sub))
     End Sub
 
-    ''' <summary>Types into a box and moves on to the next control, so its Leave handlers run.</summary>
-    Public Sub TypeInto(box As Control, text As String)
-        OnUi(Sub()
-                 ShowTabOf(box)
-                 box.Focus()
-                 box.Text = text
-                 box.FindForm().SelectNextControl(box, True, True, True, True)
-             End Sub)
+    ''' <summary>Types into a box and moves on to the next control, so its Leave handlers run; with
+    ''' wait False it does not wait for them, for a handler that answers with a message.</summary>
+    Public Sub TypeInto(box As Control, text As String, Optional wait As Boolean = True)
+        Dim type As Action = Sub()
+                                 ShowTabOf(box)
+                                 box.Focus()
+                                 box.Text = text
+                                 box.FindForm().SelectNextControl(box, True, True, True, True)
+                             End Sub
+        If wait Then OnUi(type) Else Main.BeginInvoke(type)
     End Sub
 
     Private Shared Sub ShowTabOf(control As Control)
@@ -147,6 +149,25 @@ Public NotInheritable Class ProgramRun
         OnUi(Sub() box.DialogResult = result)
         WaitClosed(box)
         Return caption & ": " & text
+    End Function
+
+    ''' <summary>Answers the first message box that the start shows, before the main window is there,
+    ''' and gives back its caption and text.</summary>
+    Public Shared Function AnswerAtStart() As Task(Of String)
+        Return Task.Run(Function()
+                            Dim box As Form = Nothing
+                            WaitUntil(Function()
+                                          Try
+                                              box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.IsHandleCreated)
+                                          Catch ex As InvalidOperationException
+                                          End Try
+                                          Return box IsNot Nothing
+                                      End Function)
+                            Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
+                            Dim caption = CStr(box.Invoke(New Func(Of String)(Function() box.Text)))
+                            box.Invoke(New Action(Sub() box.DialogResult = DialogResult.OK))
+                            Return caption & ": " & text
+                        End Function)
     End Function
 
     ''' <summary>Waits until a window is gone and, for a dialog, until its ShowDialog has returned.</summary>
