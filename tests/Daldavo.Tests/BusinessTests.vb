@@ -14,7 +14,9 @@ Public Class BusinessTests
 
     <Fact>
     Public Sub ReplacingAnEmptyTextLeavesTheTextAsItIs()
-        Assert.Equal("Survey<br/>report", New clsGeneral().ReplaceText("Survey<br/>report", "", vbLf))
+        Dim replaced = Task.Run(Function() New clsGeneral().ReplaceText("Survey<br/>report", "", vbLf))
+        Assert.True(replaced.Wait(5000), "ReplaceText did not end")
+        Assert.Equal("Survey<br/>report", replaced.Result)
     End Sub
 
     <Fact>

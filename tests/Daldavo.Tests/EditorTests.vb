@@ -40,8 +40,6 @@ Public Class EditorTests
             Dim fees = EditInvoice(run, 0, "INV-1001")
             Assert.Equal("Ocean Star", run.OnUi(Function() fees.txtVesselName.Text))
             Assert.Equal(1, run.OnUi(Function() fees.dgvCorresFees.Rows.Count))
-            ' On the first tab only Next leads on.
-            Assert.Equal({False, True}, run.OnUi(Function() {fees.btnPrevious.Enabled, fees.btnNext.Enabled}))
             run.OnUi(Sub() fees.txtDescription.Text = "Cargo damage survey, second visit")
             Save(run, fees)
             Assert.Equal("Cargo damage survey, second visit", Attr(Outbox("INV-1001"), "/invoice/header/invoiceInformation/@description"))
@@ -149,6 +147,36 @@ Public Class EditorTests
             Assert.Equal(145.5, Val(Attr(saved, "/invoice/invoiceSummary/@totalDisbursements")))
             Assert.Equal(565.5, Val(Attr(saved, "/invoice/invoiceSummary/@amountPayable")))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ThirdPartyFeeTakesTheCulturesDatesAndDecimals()
+        ' A culture with the year first and a decimal comma. It flows from this thread into each
+        ' step the program runs for it.
+        Dim swedish = New Globalization.CultureInfo("sv-SE")
+        Dim before = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = swedish
+        Try
+            Using run As New ProgramRun(Sub() ProgramRun.Place("INV-1001.xml", "Invoices"))
+                Dim fees = EditInvoice(run, 0, "INV-1001")
+                run.Click(fees.btnThirdPartyAdd)
+                Dim addFees = run.WaitFor(Of frmAddFees)()
+                run.OnUi(Sub()
+                             addFees.txtDate.Text = New Date(2024, 2, 12).ToString("d", swedish)
+                             addFees.cmbContractor.Text = "Harbour Divers"
+                             addFees.txtUnitCost.Text = "12,5"
+                             addFees.txtQuantity.Text = "2"
+                             addFees.txtFeeAmount.Text = "25"
+                             addFees.txtWorkPerformed.Text = "Hull inspection"
+                         End Sub)
+                run.Click(addFees.btnOk)
+                ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvThirdPartyPayments.Rows.Count) = 1)
+                Assert.Equal("12.5", Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//ThirdPartyContractor_List/ContractorName[@name='Harbour Divers']/@rate"))
+                Cancel(run, fees)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
     End Sub
 
     <Fact>

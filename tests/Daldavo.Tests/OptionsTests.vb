@@ -117,6 +117,7 @@ Public Class OptionsTests
             WithBrowserLeftOpen(Sub()
                                     run.FollowLink(splash.lnkdaldavo)
                                     ProgramRun.WaitUntil(Function() ProgramRun.BrowserLog().Contains("www.daldavo.example"))
+                                    Assert.True(Task.Run(Sub() run.OnUi(Sub() splash.Refresh())).Wait(5000), "the welcome screen stopped responding")
                                     run.ClickOn(splash.lblVersion)
                                     ProgramRun.WaitUntil(Function() run.OnUi(Function() splash.IsDisposed OrElse Not splash.Visible))
                                 End Sub)

@@ -77,7 +77,7 @@ Public Class PortalTests
             Assert.Empty(Received("11"))
             Assert.Equal(2, Directory.GetFiles(ProgramRun.DataPath("Invoices")).Length)
             ' The failed check goes no further: nothing is stamped for the archive.
-            Assert.Equal("0001-01-01", Attr(ProgramRun.DataPath("Invoices", "INV-1001.xml"), "/invoice/@archiveDate"))
+            Assert.All(Directory.GetFiles(ProgramRun.DataPath("Invoices")), Sub(f) Assert.Equal("0001-01-01", Attr(f, "/invoice/@archiveDate")))
 
             list = SendAll(run, "North Mutual")
             LogIn(run, "sam", "harbour1")
