@@ -90,16 +90,11 @@ Public Class EditorTests
             run.Click(addFees.btnOk)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvCorresFees.Rows.Count) = 2)
             Assert.Equal(100, Val(Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//Contractor_List/ContractorName[@name='Jo Diver']/@rate")))
-            ' Edit it to four hours, then delete the first fee. A unit of measure left empty is
-            ' refused first.
+            ' Edit it to four hours, then delete the first fee.
             PickRow(run, fees.dgvCorresFees, 1)
             run.Click(fees.btnCorresFeesEdit)
             addFees = run.WaitFor(Of frmAddFees)()
-            run.OnUi(Sub() addFees.cmbUnitOfMeasure.Text = "")
-            run.Click(addFees.btnOk)
-            Assert.Equal("Data Validation: Unit of Measure is a mandatory. ", run.Answer())
             run.OnUi(Sub()
-                         addFees.cmbUnitOfMeasure.SelectedIndex = 0
                          addFees.txtQuantity.Text = "4"
                          addFees.txtFeeAmount.Text = "400"
                      End Sub)

@@ -88,9 +88,12 @@ Public Class ImportTests
     End Sub
 
     <Fact>
-    Public Sub LineAmountThatDoesNotMatchItsRateIsReportedAndNothingIsWritten()
+    Public Sub FileThatCanNotBeReadIsReportedAndNothingIsWritten()
         Using run As New ProgramRun()
-            Dim form = Import(run, "mismatch98b.csv", False, "Sterling (GBP)")
+            Dim form = Import(run, "noheader98b.csv", False, "Sterling (GBP)")
+            Assert.StartsWith("Ledes File Parse Error: ", run.Answer())
+            run.WaitClosed(form)
+            form = Import(run, "mismatch98b.csv", False, "Sterling (GBP)")
             Assert.StartsWith("Ledes File Parse Error: A line item amount does not match", run.Answer())
             run.WaitClosed(form)
             Assert.Empty(Directory.GetFiles(ProgramRun.DataPath("Imports")))

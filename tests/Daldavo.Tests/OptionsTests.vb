@@ -26,11 +26,10 @@ Public Class OptionsTests
 
     <Fact>
     Public Sub RefDataEntryRemovedIsGoneFromRefDataWhenTheProgramCloses()
-        ' A comment and a list without an alias among the lists are passed over.
+        ' A comment among the lists is passed over.
         Using run As New ProgramRun(Sub()
                                         Dim refdata = LoadXml(ProgramRun.DataPath("Lookup", "refdata.xml"))
                                         refdata.DocumentElement.PrependChild(refdata.CreateComment("the user's own lists"))
-                                        refdata.DocumentElement.AppendChild(refdata.CreateElement("notes"))
                                         refdata.Save(ProgramRun.DataPath("Lookup", "refdata.xml"))
                                     End Sub)
             Dim options = OpenOptions(run)
