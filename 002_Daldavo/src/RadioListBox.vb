@@ -83,6 +83,7 @@ Public Class RadioListBox
         Dim Selected As Boolean = ((e.State And DrawItemState.Selected) = DrawItemState.Selected)
         Dim RadioState As VisualStyles.RadioButtonState = IIf(Selected, VisualStyles.RadioButtonState.CheckedNormal, VisualStyles.RadioButtonState.UncheckedNormal)
         Dim PaintBrush As Brush
+        Dim OwnBrush As Brush = Nothing
         If (e.State And DrawItemState.Disabled) = DrawItemState.Disabled Then
             PaintBrush = SystemBrushes.GrayText
             RadioState = IIf(Selected, VisualStyles.RadioButtonState.CheckedDisabled, VisualStyles.RadioButtonState.UncheckedDisabled)
@@ -96,7 +97,8 @@ Public Class RadioListBox
         Else
             ' A colour that is no system colour has no system brush; it gets one of its own,
             ' released once the item is drawn.
-            PaintBrush = New SolidBrush(ForeColor)
+            OwnBrush = New SolidBrush(ForeColor)
+            PaintBrush = OwnBrush
         End If
         RSelect = e.Bounds
         RSelect.Width = DotSize
@@ -112,7 +114,7 @@ Public Class RadioListBox
             e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, PaintBrush, RText, Align)
         End If
         e.DrawFocusRectangle()
-        If Not ForeColor.IsSystemColor AndAlso PaintBrush IsNot SystemBrushes.GrayText AndAlso PaintBrush IsNot SystemBrushes.HighlightText Then PaintBrush.Dispose()
+        If OwnBrush IsNot Nothing Then OwnBrush.Dispose()
 
     End Sub
 

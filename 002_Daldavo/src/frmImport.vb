@@ -616,8 +616,8 @@ Public Class frmImport
             End If
             System.IO.File.Copy(sFilePath, sTempCsvPath)
 
-            ' Only these extensions are parsed; anything else throws, and the Catch raises it on to
-            ' ConvertCSVtoXML, which reports the parse error.
+            ' Only these extensions are parsed; anything else throws on to ConvertCSVtoXML, which
+            ' reports the parse error.
             Select Case LCase(sExt)
                 Case ".csv", ".txt", ".doc", ".xls"
                     'convert any text-like file or spreadsheet derived from csv format
@@ -626,8 +626,6 @@ Public Class frmImport
                     Throw New Exception("Unknown file extension encountered: " & sFilePath)
             End Select
 
-        Catch ex As Exception
-            Throw
         Finally
             Try
                 If System.IO.File.Exists(sTempCsvPath) Then

@@ -619,9 +619,6 @@ ExitOpen:
     <DllImport("wininet.dll", EntryPoint:="InternetAutodialHangup")> _
     Private Shared Function InternetAutodialHangup(ByVal dwReserved As Integer) As Integer
     End Function
-    <DllImport("kernel32", SetLastError:=True, CharSet:=CharSet.Ansi, ExactSpelling:=True)> _
-    Private Shared Function GetLastError() As Integer
-    End Function
 #End Region
 
 

@@ -79,14 +79,7 @@ Public Class EditorTests
             ' A fee by a new contractor: its rate is kept in refdata.xml.
             run.Click(fees.btnCorresFeesAdd)
             Dim addFees = run.WaitFor(Of frmAddFees)()
-            run.OnUi(Sub()
-                         addFees.txtDate.Text = Day(2024, 2, 12)
-                         addFees.cmbContractor.Text = "Jo Diver"
-                         addFees.txtUnitCost.Text = "100"
-                         addFees.txtQuantity.Text = "3"
-                         addFees.txtFeeAmount.Text = "300"
-                         addFees.txtWorkPerformed.Text = "Hold inspection"
-                     End Sub)
+            FillFee(run, addFees, Day(2024, 2, 12), "Jo Diver", "100", "3", "300", "Hold inspection")
             run.Click(addFees.btnOk)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvCorresFees.Rows.Count) = 2)
             Assert.Equal(100, Val(Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//Contractor_List/ContractorName[@name='Jo Diver']/@rate")))
@@ -156,14 +149,7 @@ Public Class EditorTests
                 Dim fees = EditInvoice(run, 0, "INV-1001")
                 run.Click(fees.btnThirdPartyAdd)
                 Dim addFees = run.WaitFor(Of frmAddFees)()
-                run.OnUi(Sub()
-                             addFees.txtDate.Text = New Date(2024, 2, 12).ToString("d", swedish)
-                             addFees.cmbContractor.Text = "Harbour Divers"
-                             addFees.txtUnitCost.Text = "12,5"
-                             addFees.txtQuantity.Text = "2"
-                             addFees.txtFeeAmount.Text = "25"
-                             addFees.txtWorkPerformed.Text = "Hull inspection"
-                         End Sub)
+                FillFee(run, addFees, New Date(2024, 2, 12).ToString("d", swedish), "Harbour Divers", "12,5", "2", "25", "Hull inspection")
                 run.Click(addFees.btnOk)
                 ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvThirdPartyPayments.Rows.Count) = 1)
                 Assert.Equal("12.5", Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//ThirdPartyContractor_List/ContractorName[@name='Harbour Divers']/@rate"))

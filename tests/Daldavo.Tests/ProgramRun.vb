@@ -97,6 +97,11 @@ Public NotInheritable Class ProgramRun
     End Sub
 
     Public Function WaitFor(match As Func(Of Form, Boolean), Optional seconds As Integer = 20) As Form
+        Return WaitForForm(match, seconds)
+    End Function
+
+    ''' <summary>Waits for a shown form that matches; it needs no main window.</summary>
+    Private Shared Function WaitForForm(match As Func(Of Form, Boolean), Optional seconds As Integer = 20) As Form
         Dim found As Form = Nothing
         Dim limit = DateTime.Now.AddSeconds(seconds)
         Do
@@ -143,31 +148,28 @@ Public NotInheritable Class ProgramRun
 
     ''' <summary>Waits for a message box, answers it and gives back its caption and text.</summary>
     Public Function Answer(Optional result As DialogResult = DialogResult.OK) As String
-        Dim box = WaitFor(Function(f) f.GetType().Name = "MessageBoxForm")
-        Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
-        Dim caption = OnUi(Function() box.Text)
-        OnUi(Sub() box.DialogResult = result)
+        Dim box = WaitFor(AddressOf IsMessageBox)
+        Dim said = AnswerBox(box, result)
         WaitClosed(box)
-        Return caption & ": " & text
+        Return said
     End Function
 
     ''' <summary>Answers the first message box that the start shows, before the main window is there,
     ''' and gives back its caption and text.</summary>
     Public Shared Function AnswerAtStart() As Task(Of String)
-        Return Task.Run(Function()
-                            Dim box As Form = Nothing
-                            WaitUntil(Function()
-                                          Try
-                                              box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.IsHandleCreated)
-                                          Catch ex As InvalidOperationException
-                                          End Try
-                                          Return box IsNot Nothing
-                                      End Function)
-                            Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
-                            Dim caption = CStr(box.Invoke(New Func(Of String)(Function() box.Text)))
-                            box.Invoke(New Action(Sub() box.DialogResult = DialogResult.OK))
-                            Return caption & ": " & text
-                        End Function)
+        Return Task.Run(Function() AnswerBox(WaitForForm(AddressOf IsMessageBox), DialogResult.OK))
+    End Function
+
+    Private Shared Function IsMessageBox(form As Form) As Boolean
+        Return form.GetType().Name = "MessageBoxForm"
+    End Function
+
+    ''' <summary>Answers a message box on its own thread and gives back its caption and text.</summary>
+    Private Shared Function AnswerBox(box As Form, result As DialogResult) As String
+        Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
+        Dim caption = CStr(box.Invoke(New Func(Of String)(Function() box.Text)))
+        box.Invoke(New Action(Sub() box.DialogResult = result))
+        Return caption & ": " & text
     End Function
 
     ''' <summary>Waits until a window is gone and, for a dialog, until its ShowDialog has returned.</summary>

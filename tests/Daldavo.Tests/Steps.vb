@@ -69,6 +69,18 @@ Friend Module Steps
                  End Sub)
     End Sub
 
+    ''' <summary>Fills the fee dialog's fields as a user types them.</summary>
+    Public Sub FillFee(run As ProgramRun, addFees As frmAddFees, day As String, contractor As String, unitCost As String, quantity As String, amount As String, work As String)
+        run.OnUi(Sub()
+                     addFees.txtDate.Text = day
+                     addFees.cmbContractor.Text = contractor
+                     addFees.txtUnitCost.Text = unitCost
+                     addFees.txtQuantity.Text = quantity
+                     addFees.txtFeeAmount.Text = amount
+                     addFees.txtWorkPerformed.Text = work
+                 End Sub)
+    End Sub
+
     Public Function NewInvoice(run As ProgramRun) As frmFees
         run.Click(run.Main.btnNew)
         Return run.WaitFor(Of frmFees)()
