@@ -21,17 +21,12 @@ namespace Common
 
 		public string GetShortDateFormat()
 		{
-			string functionReturnValue = null;
-			functionReturnValue = GetUserLocaleInfo(31);
-			return functionReturnValue;
+			return GetUserLocaleInfo(LOCALE_SSHORTDATE);
 		}
 
 		public string GetDateSeparator()
 		{
-			string functionReturnValue = null;
-			functionReturnValue = GetUserLocaleInfo(29);
-
-			return functionReturnValue;
+			return GetUserLocaleInfo(LOCALE_SDATE);
 		}
 
 		public string StrFromSz(string szTmp)
@@ -54,17 +49,17 @@ namespace Common
 		}
 
 		/// <summary>
-		/// Only 31 and 14 have their own branches. Every other code, including 29, returns the
-		/// culture's date separator.
+		/// Only LOCALE_SSHORTDATE and LOCALE_SDECIMAL have their own branches. Every other code,
+		/// including LOCALE_SDATE, returns the culture's date separator.
 		/// </summary>
 		public string GetUserLocaleInfo(long dwLCType)
 		{
 			string functionReturnValue = null;
-			if (dwLCType == 31L)
+			if (dwLCType == LOCALE_SSHORTDATE)
 			{
                 functionReturnValue = System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern;
 			}
-			else if (dwLCType == 14L)
+			else if (dwLCType == LOCALE_SDECIMAL)
 			{
 				functionReturnValue = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator;
 			}
@@ -92,7 +87,7 @@ namespace Common
 				// an error.
 				if (Operators.CompareString(strNumber, string.Empty, false) == 0 | !Information.IsNumeric(strNumber))
 				{
-					strNumber = Conversions.ToString(0);
+					strNumber = "0";
 				}
 				//Ensure no precision beyond 2 dp
 				decimal dConverted = System.Convert.ToDecimal(strNumber);
@@ -102,18 +97,16 @@ namespace Common
 				dConverted = Conversions.ToDecimal(dConverted.ToString("###,###,###.00"));
 				// The decimal text uses the culture's separator, so in a comma-decimal culture
 				// "1234,57" becomes "1234.57".
-				string u = Strings.Replace(Conversions.ToString(dConverted), GetDecimalSep(), ".", 1, -1, CompareMethod.Binary);
-                functionReturnValue = u;
+				functionReturnValue = Strings.Replace(Conversions.ToString(dConverted), GetDecimalSep(), ".", 1, -1, CompareMethod.Binary);
 
 			}
 			catch (Exception e)
 			{
 				ProjectData.SetProjectError(e);
-				Exception difficult = e;
 				// On failure the user sees the message and the caller gets an empty string, not an
 				// exception.
 				functionReturnValue = "";
-				Interaction.MsgBox(difficult.Message, MsgBoxStyle.OkOnly, null);
+				Interaction.MsgBox(e.Message, MsgBoxStyle.OkOnly, null);
 				ProjectData.ClearProjectError();
 			}
 
@@ -121,9 +114,7 @@ namespace Common
 		}
 		public string GetDecimalSep()
 		{
-			string functionReturnValue = null;
-			functionReturnValue = GetUserLocaleInfo(LOCALE_SDECIMAL);
-			return functionReturnValue;
+			return GetUserLocaleInfo(LOCALE_SDECIMAL);
 		}
 
 		//********************************************************************
@@ -144,7 +135,6 @@ namespace Common
 			catch (Exception e)
 			{
 				ProjectData.SetProjectError(e);
-				Exception ex = e;
 				functionReturnValue = "";
 				// Raises the error again with this class and method added to the source, so the
 				// caller gets the exception and never receives the empty string.
@@ -172,7 +162,6 @@ namespace Common
 			catch (Exception e)
 			{
 				ProjectData.SetProjectError(e);
-				Exception ex = e;
 				// Raises the error again, so the default date is never returned to callers.
 				Information.Err().Raise(Information.Err().Number, Information.Err().Source + "->" + Versioned.TypeName(this) + STR_ProcName, Information.Err().Description);
 				ProjectData.ClearProjectError();
@@ -197,7 +186,6 @@ namespace Common
 			catch (Exception e)
 			{
 				ProjectData.SetProjectError(e);
-				Exception ex = e;
 				bEnteredDate = false;
 				ProjectData.ClearProjectError();
 			}
@@ -211,13 +199,12 @@ namespace Common
 			catch (Exception e)
 			{
 				ProjectData.SetProjectError(e);
-				Exception ex = e;
 				bTodayDate = false;
 				ProjectData.ClearProjectError();
 			}
 
 			// If either conversion fails, the result is false.
-			if (bEnteredDate && bTodayDate != false)
+			if (bEnteredDate && bTodayDate)
 			{
 				// True only when the entered date is strictly before the other date. Equal dates
 				// give false.
