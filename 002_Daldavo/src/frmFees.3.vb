@@ -381,11 +381,11 @@ Partial Public Class frmFees
                     ctl.Items.Insert(intLoop, rows(intLoop).Item("currency_Text") & " (" & rows(intLoop).Item("pkid") & ")")
 
                     If m_IsInvoice = True Then
-                        If (m_objInvoice.currency1 = rows(intLoop).Item("pkid")) Then
+                        If (m_objInvoice.currency = rows(intLoop).Item("pkid")) Then
                             m_selIndex = intLoop
                         End If
                     Else
-                        If (m_objInvoice.currency1 = rows(intLoop).Item("pkid")) Then
+                        If (m_objInvoice.currency = rows(intLoop).Item("pkid")) Then
                             m_selIndex = intLoop
                         End If
                     End If
@@ -394,7 +394,7 @@ Partial Public Class frmFees
 
             End If
 
-            ' m_selIndex stays -1 when no row's pkid equals currency1, which leaves the combo with
+            ' m_selIndex stays -1 when no row's pkid equals currency, which leaves the combo with
             ' no selection. When several rows match, the last one wins.
             ctl.SelectedIndex = m_selIndex
 

@@ -268,7 +268,7 @@ Partial Public Class frmFees
 
             ' The payable currency box is filled only when m_IsInvoice is set.
             If m_IsInvoice = True Then
-                txtAmtPayable1.Text = m_objInvoice.currency1
+                txtAmtPayable1.Text = m_objInvoice.currency
             End If
 
             txtPayeeVATNumber.Text = m_objInvoice.payeeVAT

@@ -170,7 +170,7 @@ Partial Public Class frmFees
             m_objInvoice.payeeaddress3 = txtPayeeAddressLine3.Text
             m_objInvoice.payeeaddress4 = txtPayeeAddressLine4.Text
             m_objInvoice.payeeregistration = txtPayeeRegistration.Text
-            m_objInvoice.currency1 = txtAmtPayable1.Text
+            m_objInvoice.currency = txtAmtPayable1.Text
             m_objInvoice.payeeVAT = txtPayeeVATNumber.Text
 
 

@@ -193,7 +193,7 @@ Public Class frmInvoiceList
             ' Column 0 is the empty check-box column and is the item's own text. The name lands in
             ' SubItems(1), which MoveToArchive reads back.
             lvwInvoices.SubItems.Add(strFileName.Trim())
-            lvwInvoices.SubItems.Add(m_objInvoice.currency1)
+            lvwInvoices.SubItems.Add(m_objInvoice.currency)
             ' "#" digits print no zeros. For example, 1234.5 shows as "1,234.50" and 0.5 as ".50".
             lvwInvoices.SubItems.Add(m_objInvoice.SummamountPayable.ToString("###,###,###.00"))
             lstInvoices.Items.Add(lvwInvoices)

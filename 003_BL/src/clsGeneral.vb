@@ -263,8 +263,8 @@ Public Class clsGeneral
     Public Function IsValidYear(ByRef pDate As Object) As Boolean
 
         If IsDate(pDate) Then
-            Dim lng As Integer = Year(CDate(pDate))
-            Select Case lng
+            Dim intYear As Integer = Year(CDate(pDate))
+            Select Case intYear
                 Case Is < 1920
                     IsValidYear = False
                 Case Is > 2099
@@ -379,12 +379,12 @@ Public Class clsGeneral
         Return Left$(zpWork, lngWptr - 1)
 
     End Function
-    Public Function NewerVersionExists(ByVal m_strCurrentProjectDirectory) As Boolean
-        Dim cls As New ClsVersion
-        cls.LoadLocalVersionInfo(CStr(m_strCurrentProjectDirectory))
+    Public Function NewerVersionExists(ByVal CurrentProjectDirectory) As Boolean
+        Dim objVersion As New ClsVersion
+        objVersion.LoadLocalVersionInfo(CStr(CurrentProjectDirectory))
         NewerVersionExists = False
         ' Only major versions are compared, so a newer minor version shows no message.
-        If cls.LatestMajorVersionID > cls.CurrentMajorVersionID Then
+        If objVersion.LatestMajorVersionID > objVersion.CurrentMajorVersionID Then
             NewerVersionExists = True
             MsgBox("Please note a newer version of the software is available in the download area. ", vbOKOnly, "Version")
         End If

@@ -51,7 +51,7 @@ Public Class clsHttpRequest
 	Private m_sContentType As String = "text/xml"
 	Private m_sContent As String = ""
 
-#Region "Proper1"
+#Region "Proxy and login settings"
     Private m_strPort As String
     Public Property PortNumber() As String
         Get
@@ -271,7 +271,7 @@ Public Class clsHttpRequest
                 ' Only 200 counts as success. Any other status, including other 2xx codes, goes to
                 ' Case Else.
                 If lStatus = 200 Then GoTo RequestSucceeded
-                Select Case Val(sStatus)
+                Select Case lStatus
                 Case HTTP_STATUS_PROXY_AUTH_REQ
                     ' proxy server requires a password
                     InternetSetOptionStr(hHttpRequest, INTERNET_OPTION_PROXY_USERNAME, _
@@ -344,11 +344,9 @@ ExitOpen:
     ''' InternetAttemptConnect returns 0 on success, so any non-zero result raises.
     ''' </summary>
     Private Sub CheckConnection(ByVal bolSecure As Boolean, ByVal strHost As String)
-        Dim sLocalHost As String
         If InternetAttemptConnect(0) Then
             Err.Raise(vbObjectError + 1, TypeName(Me) & "::CheckConnection", "Cannot connect to the Internet.")
         End If
-        sLocalHost = IIf(bolSecure, "https://", "http://") & strHost
     End Sub
 
 
@@ -589,7 +587,7 @@ ExitOpen:
     Private Shared Function InternetConnect(ByVal hInternetSession As Integer, ByVal sServerName As String, ByVal nServerPort As Integer, ByVal sUsername As String, ByVal sPassword As String, ByVal lService As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
     End Function
     <DllImport("wininet.dll", EntryPoint:="HttpOpenRequest")> _
-    Private Shared Function HttpOpenRequest(ByVal hHttpSession As Integer, ByVal sVerb As String, ByVal sObjectName As String, ByVal sVersion As String, ByVal sReferer As String, ByVal something As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
+    Private Shared Function HttpOpenRequest(ByVal hHttpSession As Integer, ByVal sVerb As String, ByVal sObjectName As String, ByVal sVersion As String, ByVal sReferer As String, ByVal sAcceptTypes As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
     End Function
     <DllImport("wininet.dll", EntryPoint:="HttpSendRequest")> _
     Private Shared Function HttpSendRequest(ByVal hHttpRequest As Integer, ByVal sHeaders As String, ByVal lHeadersLength As Integer, ByVal sOptional As String, ByVal lOptionalLength As Integer) As Integer

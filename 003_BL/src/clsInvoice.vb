@@ -738,7 +738,7 @@ Public Class clsInvoice
             m_payeeVAT = value
         End Set
     End Property
-    Public Property currency1() As String
+    Public Property currency() As String
 
         Get
             Return m_currency
@@ -1079,9 +1079,7 @@ Public Class clsInvoice
             objNode = m_invoiceXML.SelectSingleNode("/invoice/otherInformation")
             m_other = objNode.InnerText
 
-            Dim strother As String
-            strother = m_objGeneral.ReplaceText(m_other, "<br/>", vbLf)
-            m_other = strother
+            m_other = m_objGeneral.ReplaceText(m_other, "<br/>", vbLf)
 
 
         Catch objException As Exception
@@ -1117,13 +1115,13 @@ Public Class clsInvoice
             m_Mydata = New DataSet
             m_strPath = strPath
             m_Mydata.ReadXml(strPath)
-            Dim rowMemeber() As DataRow = m_Mydata.Tables("invoice").Select()
+            Dim rowInvoice() As DataRow = m_Mydata.Tables("invoice").Select()
 
 
             ' Any failure reading the version falls back to "1". This covers a missing version
             ' column, a null value and a missing invoice row.
             Try
-                Dim strVersion As String = rowMemeber(0)("version")
+                Dim strVersion As String = rowInvoice(0)("version")
 
                 m_version = strVersion.Trim()
             Catch objE As Exception
@@ -1297,12 +1295,10 @@ Public Class clsInvoice
                 .GetNamedItem("amountPayable").Value = m_objLocalSetting.ConvertNumericToISO(m_SummamountPayable)
             End With
             objRoot = m_invoiceXML.SelectSingleNode("/invoice/otherInformation")
-            Dim strother As String
             ' Line feeds are stored as the marker "<br/>", and LoadInfo calls ReplaceText with the
             ' arguments swapped. Assigning InnerText escapes markup, so the marker is kept as text
             ' (&lt;br/&gt; in the file), not as an element.
-            strother = m_objGeneral.ReplaceText(m_other, vbLf, "<br/>")
-            objRoot.InnerText = strother
+            objRoot.InnerText = m_objGeneral.ReplaceText(m_other, vbLf, "<br/>")
 
 
             ' IsUpload True leaves any existing attachment block as it is and ignores
@@ -1497,7 +1493,6 @@ Public Class clsInvoice
         Try
             Dim strXSLPath As String
 
-            strInvPath = strInvPath
             strXSLPath = Currentprojectfolder & "\Data\Lookup\V0-V2.xsl"
 
 

@@ -1,17 +1,16 @@
 Imports Common
 Public Class clsLookUp
 #Region "Constants and declarations"
-    Private _mObjCurrencyList As clsTextList        ' List Access Maintenance object
-    Const MPcFeesXML As String = "\Data\Lookup\"
+    Private m_objCurrencyList As clsTextList        ' List Access Maintenance object
 #End Region
 #Region " PROPERTY:  CurrencyList - LAZY LOADER "
     Public Property CurrencyList(ByVal currentProjectDirectory As String) As clsTextList
         Get
             ' Each get builds a new list and re-reads SystemRefData.xml from the Data\Lookup
             ' folder; the setter ignores its value.
-            _mObjCurrencyList = New clsTextList
-            _mObjCurrencyList.Load(currentProjectDirectory & MPcFeesXML, "SystemRefData.xml")
-            Return (_mObjCurrencyList)
+            m_objCurrencyList = New clsTextList
+            m_objCurrencyList.Load(currentProjectDirectory & clsConstant.pcFeesXML, "SystemRefData.xml")
+            Return (m_objCurrencyList)
         End Get
         Set(ByVal value As clsTextList)
             'Do nothing

@@ -68,7 +68,7 @@ Public Class clsPayments
 
         objXMLDoc = New XmlDocument
         objXMLDoc.LoadXml(Me.DisbursementsXML(DisbursementsTable))
-        Dim dis As XmlNode = objXMLDoc.SelectSingleNode("disbursements")
+        Dim disbursements As XmlNode = objXMLDoc.SelectSingleNode("disbursements")
 
         Dim taxes As XmlElement
 
@@ -83,7 +83,7 @@ Public Class clsPayments
 
 
         ' The resulting children are always in the order fees, disbursements, taxes.
-        Dim xmlOut As String = fees.OuterXml() + dis.OuterXml() + taxes.OuterXml()
+        Dim xmlOut As String = fees.OuterXml() + disbursements.OuterXml() + taxes.OuterXml()
         m_objPayments.InnerXml = xmlOut
         Return True
 
@@ -93,8 +93,6 @@ Public Class clsPayments
     ''' table gives "&lt;fees/&gt;".
     ''' </summary>
     Public Function FeesXML(ByVal FeesTable As DataTable) As String
-        Dim strXMlOut As String
-
         ' Always replaces the setting object, which DisbursementsXML then reuses.
         m_objLocalSetting = New clsLocalSetting
         Dim objXMLDoc As XmlDocument
@@ -120,12 +118,10 @@ Public Class clsPayments
             Next
 
         End If
-        strXMlOut = objXMLDoc.OuterXml()
-        Return strXMlOut
+        Return objXMLDoc.OuterXml()
 
     End Function
     Public Function DisbursementsXML(ByVal DisbursementsTable As DataTable) As String
-        Dim strXMlOut As String
         Dim objXMLDoc As XmlDocument
         Dim objElement As XmlElement
 
@@ -145,8 +141,7 @@ Public Class clsPayments
 
             Next
         End If
-        strXMlOut = objXMLDoc.OuterXml()
-        Return strXMlOut
+        Return objXMLDoc.OuterXml()
 
     End Function
 End Class
