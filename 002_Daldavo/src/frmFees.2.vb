@@ -3,7 +3,6 @@ Imports System.Security.Cryptography.X509Certificates
 Imports System.Drawing
 Imports Microsoft.VisualBasic
 Imports System.Data.SqlClient
-Imports BL.clsPublic
 Imports System.Net.Mail
 Imports System.Xml
 Imports System.ServiceProcess

@@ -1,6 +1,5 @@
 Imports BL
 Imports System.Xml
-Imports BL.DutyPartner
 
 Partial Public Class frmFees
     Inherits Form

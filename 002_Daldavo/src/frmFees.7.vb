@@ -1,8 +1,3 @@
-Imports Common.AttachedFiles
-Imports Common.CoverFolder
-Imports Common.ValidateLib
-Imports BL.clsCover
-Imports Common.clsGeneral
 Imports System.IO
 Imports System.Math
 Imports System.Array

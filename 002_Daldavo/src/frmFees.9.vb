@@ -5,7 +5,6 @@ Imports System.Data.OleDb
 Imports System.Math
 Imports System.ComponentModel
 Imports BL
-Imports Daldavo.DataAccess
 
 Partial Public Class frmFees
     Inherits System.Windows.Forms.Form

@@ -3,8 +3,6 @@ Imports System.IO
 Imports System.Xml
 Imports System.Diagnostics
 Imports System.Windows
-Imports Daldavo.BL
-Imports Daldavo.Common
 
 
 ''' <summary>
