@@ -754,12 +754,12 @@ Public Class frmImport
             Dim invnumber As String = String.Empty
             Dim rowinvnumber As String
             data = New XmlDocument()
-            Dim gename As String = GetUniqueTempFileName(".XML")
+            Dim tempXmlPath As String = GetUniqueTempFileName(".XML")
             Dim k As Integer = 0
-            Dim difinvnumber As String = "0"
+            Dim lastInvNumber As String = "0"
             Dim batchno As Integer = 0
             Dim j As Integer = 0
-            Dim select1 As String
+            Dim invoiceFilter As String
             Dim datarows() As DataRow
             ' A new invoice starts whenever INVOICE_NUMBER differs from the previous row. Select
             ' then gathers every row with that number, so an invoice whose rows are not adjacent
@@ -767,18 +767,18 @@ Public Class frmImport
             ' row, since "0" is also the starting marker.
             For k = 0 To datarowinvoice.Tables(0).Rows.Count - 1
                 rowinvnumber = (datarowinvoice.Tables(0).Rows(k)("INVOICE_NUMBER")).ToString
-                If difinvnumber <> rowinvnumber Or difinvnumber = "0" Then
+                If lastInvNumber <> rowinvnumber Or lastInvNumber = "0" Then
                     batchno = batchno + 1
-                    difinvnumber = rowinvnumber
+                    lastInvNumber = rowinvnumber
                     ' Single quotes are doubled for the DataTable filter syntax: A'1 gives
                     ' INVOICE_NUMBER='A''1'.
-                    select1 = "INVOICE_NUMBER='" & rowinvnumber.Replace("'", "''") & "'"
-                    datarows = datarowinvoice.Tables(0).Select(select1)
+                    invoiceFilter = "INVOICE_NUMBER='" & rowinvnumber.Replace("'", "''") & "'"
+                    datarows = datarowinvoice.Tables(0).Select(invoiceFilter)
 
-                    Dim dt6injXML As DataTable = New DataTable("invoice")
+                    Dim dtInvoice As DataTable = New DataTable("invoice")
 
                     dstemp.Tables.Clear()
-                    dstemp.Tables.Add(dt6injXML)
+                    dstemp.Tables.Add(dtInvoice)
 
                     For j = 0 To datarowinvoice.Tables(0).Columns.Count - 1
 
@@ -794,8 +794,8 @@ Public Class frmImport
                     ' <invoices><invoice>…</invoice>…</invoices>. Every cell holds a string, never
                     ' DBNull, so each row writes one element per column, and the fixed child
                     ' indexes used later depend on that.
-                    dstemp.WriteXml(gename)
-                    data.Load(gename)
+                    dstemp.WriteXml(tempXmlPath)
+                    data.Load(tempXmlPath)
 
 
                     Dim Feenodeinv As XmlNode
@@ -1266,31 +1266,31 @@ Public Class frmImport
                 strfees = "<Fees>"
                 strExpense = "<Expence>"
                 For i As Integer = 0 To xmlDoc.ChildNodes(0).ChildNodes.Count - 1
-                    Dim fragnode2 As XmlElement
-                    fragnode2 = CType(xmlDoc.ChildNodes(0).ChildNodes(i), XmlElement)
+                    Dim lineNode As XmlElement
+                    lineNode = CType(xmlDoc.ChildNodes(0).ChildNodes(i), XmlElement)
                     ' Inside each <FeeN> the children follow the file's column order. The indexes
                     ' used below (1 type, 2 units, 3 adjustment, 4 line total, 5 date, 9
                     ' timekeeper id, 10 description, 12 unit cost, 13 timekeeper name) hold only
                     ' when the file lists these columns in the order of the name checks above. The
                     ' type match is exact and case-sensitive.
-                    If fragnode2.ChildNodes(1).InnerText = "F" Or fragnode2.ChildNodes(1).InnerText = "IF" Then
-                        strfees = strfees + fragnode2.OuterXml
+                    If lineNode.ChildNodes(1).InnerText = "F" Or lineNode.ChildNodes(1).InnerText = "IF" Then
+                        strfees = strfees + lineNode.OuterXml
                     Else
-                        strExpense = strExpense + fragnode2.OuterXml
+                        strExpense = strExpense + lineNode.OuterXml
                     End If
 
                 Next
                 strfees = strfees + "</Fees>"
                 strExpense = strExpense + "</Expence>"
                 templateDoc.LoadXml(strfees)
-                Dim money As Integer
+                Dim feeLine As Integer
                 Dim k As Integer
                 Dim tempdecFeeAmount As Double
                 Dim FeeAmount As Double
                 Dim rateAmount As Double
                 Dim UnitAmount As Double
                 Dim TotalAmount As Double
-                money = 0
+                feeLine = 0
                 k = 23
                 tempdecFeeAmount = 0.0
                 FeeAmount = 0.0
@@ -1303,31 +1303,31 @@ Public Class frmImport
                     For k = 23 And k To k + feecount
                         Dim FeeAmountpos As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(k)
 
-                        Dim fragnode2 As XmlElement
-                        fragnode2 = CType(templateDoc.ChildNodes(0).ChildNodes(money), XmlElement)
+                        Dim lineNode As XmlElement
+                        lineNode = CType(templateDoc.ChildNodes(0).ChildNodes(feeLine), XmlElement)
                         Dim modFee As Integer = k Mod 2
 
                         If modFee <> 0 Then
 
 
-                            If fragnode2.ChildNodes(4).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(4).InnerText) Then
-                                tempdecFeeAmount = tempdecFeeAmount + CDbl(fragnode2.ChildNodes(4).InnerText)
+                            If lineNode.ChildNodes(4).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(4).InnerText) Then
+                                tempdecFeeAmount = tempdecFeeAmount + CDbl(lineNode.ChildNodes(4).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(3).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(3).InnerText) Then
-                                FeeAmount = CDbl(fragnode2.ChildNodes(3).InnerText)
+                            If lineNode.ChildNodes(3).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(3).InnerText) Then
+                                FeeAmount = CDbl(lineNode.ChildNodes(3).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(2).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(2).InnerText) Then
-                                UnitAmount = CDbl(fragnode2.ChildNodes(2).InnerText)
+                            If lineNode.ChildNodes(2).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(2).InnerText) Then
+                                UnitAmount = CDbl(lineNode.ChildNodes(2).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(12).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(12).InnerText) Then
-                                rateAmount = CDbl(fragnode2.ChildNodes(12).InnerText)
+                            If lineNode.ChildNodes(12).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(12).InnerText) Then
+                                rateAmount = CDbl(lineNode.ChildNodes(12).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(4).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(4).InnerText) Then
-                                TotalAmount = CDbl(fragnode2.ChildNodes(4).InnerText)
+                            If lineNode.ChildNodes(4).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(4).InnerText) Then
+                                TotalAmount = CDbl(lineNode.ChildNodes(4).InnerText)
 
                             End If
                             Dim c As Double
@@ -1340,78 +1340,78 @@ Public Class frmImport
                             ' A fee line with no unit cost gets its charge slot emptied. RemoveAll
                             ' keeps the element with a full end tag, so it serializes as
                             ' "<fee></fee>", the exact text stripped from the output at the end.
-                            If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
+                            If lineNode.ChildNodes(12).InnerText <> String.Empty Then
 
 
-                                For Each fragFeddochildnode As XmlElement In FeeAmountpos.ChildNodes
-                                    If fragFeddochildnode.Name = "charge_date" Then
-                                        fragFeddochildnode.InnerText = fragnode2.ChildNodes(5).InnerText
+                                For Each slotChild As XmlElement In FeeAmountpos.ChildNodes
+                                    If slotChild.Name = "charge_date" Then
+                                        slotChild.InnerText = lineNode.ChildNodes(5).InnerText
                                     End If
-                                    If fragFeddochildnode.Name = "tk_id" Then
-                                        fragFeddochildnode.InnerText = fragnode2.ChildNodes(9).InnerText
+                                    If slotChild.Name = "tk_id" Then
+                                        slotChild.InnerText = lineNode.ChildNodes(9).InnerText
                                     End If
-                                    If fragFeddochildnode.Name = "charge_desc" Then
-                                        fragFeddochildnode.InnerText = Replacequotes(fragnode2.ChildNodes(10).InnerText)
+                                    If slotChild.Name = "charge_desc" Then
+                                        slotChild.InnerText = Replacequotes(lineNode.ChildNodes(10).InnerText)
                                     End If
-                                    If fragFeddochildnode.Name = "acca_task" Then
-                                        fragFeddochildnode.InnerText = String.Empty
+                                    If slotChild.Name = "acca_task" Then
+                                        slotChild.InnerText = String.Empty
 
                                     End If
-                                    If fragFeddochildnode.Name = "acca_activity" Then
-                                        fragFeddochildnode.InnerText = String.Empty
+                                    If slotChild.Name = "acca_activity" Then
+                                        slotChild.InnerText = String.Empty
                                     End If
-                                    If fragFeddochildnode.Name = "charge_type" Then
+                                    If slotChild.Name = "charge_type" Then
                                         ' Units of exactly "1" give "F" and anything else, "1.0"
                                         ' included, gives "U".
-                                        If fragnode2.ChildNodes(2).InnerText = "1" Then
-                                            fragFeddochildnode.InnerText = "F"
+                                        If lineNode.ChildNodes(2).InnerText = "1" Then
+                                            slotChild.InnerText = "F"
                                         Else
-                                            fragFeddochildnode.InnerText = "U"
+                                            slotChild.InnerText = "U"
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "units" Then
-                                        If fragnode2.ChildNodes(2).InnerText = String.Empty Then
-                                            fragFeddochildnode.InnerText = "0"
+                                    If slotChild.Name = "units" Then
+                                        If lineNode.ChildNodes(2).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
-                                            Dim No_Dot_Value As String = fragnode2.ChildNodes(2).InnerText
-                                            fragFeddochildnode.InnerText = No_Dot_Value
+                                            Dim No_Dot_Value As String = lineNode.ChildNodes(2).InnerText
+                                            slotChild.InnerText = No_Dot_Value
                                         End If
 
                                     End If
-                                    If fragFeddochildnode.Name = "rate" Then
-                                        If fragnode2.ChildNodes(12).InnerText = String.Empty Then
-                                            fragFeddochildnode.InnerText = "0"
+                                    If slotChild.Name = "rate" Then
+                                        If lineNode.ChildNodes(12).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
-                                            Dim No_Dot_Value As String = fragnode2.ChildNodes(12).InnerText
-                                            fragFeddochildnode.InnerText = No_Dot_Value
+                                            Dim No_Dot_Value As String = lineNode.ChildNodes(12).InnerText
+                                            slotChild.InnerText = No_Dot_Value
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "base_amount" Then
-                                        If fragnode2.ChildNodes(4).InnerText = String.Empty Then
-                                            fragFeddochildnode.InnerText = "0"
+                                    If slotChild.Name = "base_amount" Then
+                                        If lineNode.ChildNodes(4).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
                                             Dim UnitvalueNew As Double
                                             Dim rateValueNew As Double
-                                            If fragnode2.ChildNodes(2).InnerText <> String.Empty Then
+                                            If lineNode.ChildNodes(2).InnerText <> String.Empty Then
                                                 ' Text converts to Double with the current culture.
                                                 ' Units "2.5" and rate "200" give 500.
-                                                UnitvalueNew = fragnode2.ChildNodes(2).InnerText
+                                                UnitvalueNew = lineNode.ChildNodes(2).InnerText
                                             Else
                                                 UnitvalueNew = 0.0
                                             End If
 
-                                            If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
-                                                rateValueNew = fragnode2.ChildNodes(12).InnerText
+                                            If lineNode.ChildNodes(12).InnerText <> String.Empty Then
+                                                rateValueNew = lineNode.ChildNodes(12).InnerText
                                             Else
                                                 rateValueNew = 0.0
                                             End If
-                                            fragFeddochildnode.InnerText = UnitvalueNew * rateValueNew
+                                            slotChild.InnerText = UnitvalueNew * rateValueNew
 
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "total_amount" Then
+                                    If slotChild.Name = "total_amount" Then
 
-                                        fragFeddochildnode.InnerText = fragnode2.ChildNodes(4).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(4).InnerText
 
 
                                     End If
@@ -1424,68 +1424,68 @@ Public Class frmImport
                             End If
                         Else
 
-                            money = money + 1
+                            feeLine = feeLine + 1
 
                             ' The adjustment slot is filled only for a non-empty, non-zero
                             ' adjustment. AndAlso keeps CDbl off the empty text. Non-numeric text
                             ' throws.
-                            If fragnode2.ChildNodes(3).InnerText <> String.Empty AndAlso CDbl(fragnode2.ChildNodes(3).InnerText) <> 0 Then
+                            If lineNode.ChildNodes(3).InnerText <> String.Empty AndAlso CDbl(lineNode.ChildNodes(3).InnerText) <> 0 Then
 
-                                For Each fradoc As XmlElement In FeeAmountpos.ChildNodes
-                                    If fradoc.Name = "charge_date" Then
-                                        fradoc.InnerText = fragnode2.ChildNodes(5).InnerText
+                                For Each slotChild As XmlElement In FeeAmountpos.ChildNodes
+                                    If slotChild.Name = "charge_date" Then
+                                        slotChild.InnerText = lineNode.ChildNodes(5).InnerText
                                     End If
-                                    If fradoc.Name = "tk_id" Then
-                                        fradoc.InnerText = fragnode2.ChildNodes(9).InnerText
+                                    If slotChild.Name = "tk_id" Then
+                                        slotChild.InnerText = lineNode.ChildNodes(9).InnerText
                                     End If
-                                    If fradoc.Name = "charge_desc" Then
+                                    If slotChild.Name = "charge_desc" Then
                                         ' Lines with a unit cost get the fixed text "Adjustments";
                                         ' others keep their own description.
-                                        If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
-                                            fradoc.InnerText = "Adjustments"
+                                        If lineNode.ChildNodes(12).InnerText <> String.Empty Then
+                                            slotChild.InnerText = "Adjustments"
                                         Else
-                                            fradoc.InnerText = Replacequotes(fragnode2.ChildNodes(10).InnerText)
+                                            slotChild.InnerText = Replacequotes(lineNode.ChildNodes(10).InnerText)
                                         End If
 
                                     End If
-                                    If fradoc.Name = "acca_task" Then
-                                        fradoc.InnerText = String.Empty
+                                    If slotChild.Name = "acca_task" Then
+                                        slotChild.InnerText = String.Empty
                                     End If
-                                    If fradoc.Name = "acca_activity" Then
-                                        fradoc.InnerText = String.Empty
+                                    If slotChild.Name = "acca_activity" Then
+                                        slotChild.InnerText = String.Empty
                                     End If
-                                    If fradoc.Name = "charge_type" Then
-                                        fradoc.InnerText = "F"
+                                    If slotChild.Name = "charge_type" Then
+                                        slotChild.InnerText = "F"
                                     End If
-                                    If fradoc.Name = "units" Then
-                                        If fragnode2.ChildNodes(2).InnerText = String.Empty Then
-                                            fradoc.InnerText = "0"
+                                    If slotChild.Name = "units" Then
+                                        If lineNode.ChildNodes(2).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
                                             ' Any non-empty units value becomes 1 on the
                                             ' adjustment entry.
-                                            fradoc.InnerText = "1"
+                                            slotChild.InnerText = "1"
                                         End If
 
                                     End If
-                                    If fradoc.Name = "rate" Then
-                                        If fragnode2.ChildNodes(3).InnerText = String.Empty Then
-                                            fradoc.InnerText = "0"
+                                    If slotChild.Name = "rate" Then
+                                        If lineNode.ChildNodes(3).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
-                                            Dim No_Dot_Value As String = fragnode2.ChildNodes(3).InnerText
-                                            fradoc.InnerText = No_Dot_Value
+                                            Dim No_Dot_Value As String = lineNode.ChildNodes(3).InnerText
+                                            slotChild.InnerText = No_Dot_Value
                                         End If
                                     End If
-                                    If fradoc.Name = "base_amount" Then
-                                        If fragnode2.ChildNodes(3).InnerText = String.Empty Then
-                                            fradoc.InnerText = "0"
+                                    If slotChild.Name = "base_amount" Then
+                                        If lineNode.ChildNodes(3).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
-                                            fradoc.InnerText = fragnode2.ChildNodes(3).InnerText
+                                            slotChild.InnerText = lineNode.ChildNodes(3).InnerText
                                         End If
                                     End If
-                                    If fradoc.Name = "total_amount" Then
+                                    If slotChild.Name = "total_amount" Then
 
 
-                                        fradoc.InnerText = fragnode2.ChildNodes(4).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(4).InnerText
 
                                     End If
                                 Next
@@ -1499,79 +1499,79 @@ Public Class frmImport
                     Next
                 End If
                 templateDoc.LoadXml(strExpense)
-                Dim money3 As Integer
-                Dim k3 As Integer
+                Dim expenseLine As Integer
+                Dim expenseSlot As Integer
                 Dim tempdecExpanseAmount As Double
 
                 ' Expense slots begin right after the last fee slot. With m_FeenodeCount 5 that is
                 ' child 29.
-                k3 = 23 + feecount + 1
+                expenseSlot = 23 + feecount + 1
                 tempdecExpanseAmount = 0.0
                 If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                    ' k3 already holds the start value, so the And leaves it unchanged. The loop
+                    ' expenseSlot already holds the start value, so the And leaves it unchanged. The loop
                     ' covers Expencecount + 1 slots, one per expense line, read in order through
-                    ' money3, which starts at 0.
-                    For k3 = 23 + feecount + 1 And k3 To k3 + Expencecount
-                        Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(k3)
-                        Dim fradoc As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(money3), XmlElement)
-                        money3 = money3 + 1
-                        If fradoc.ChildNodes(4).InnerText <> String.Empty And IsNumeric(fradoc.ChildNodes(4).InnerText) Then
-                            tempdecExpanseAmount = tempdecExpanseAmount + CDbl(fradoc.ChildNodes(4).InnerText)
+                    ' expenseLine, which starts at 0.
+                    For expenseSlot = 23 + feecount + 1 And expenseSlot To expenseSlot + Expencecount
+                        Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(expenseSlot)
+                        Dim lineNode As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(expenseLine), XmlElement)
+                        expenseLine = expenseLine + 1
+                        If lineNode.ChildNodes(4).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(4).InnerText) Then
+                            tempdecExpanseAmount = tempdecExpanseAmount + CDbl(lineNode.ChildNodes(4).InnerText)
 
                         End If
-                        For Each fragFeddochildnode As XmlElement In Feedocchildnode.ChildNodes
-                            If fragFeddochildnode.Name = "charge_date" Then
-                                fragFeddochildnode.InnerText = fradoc.ChildNodes(5).InnerText
+                        For Each slotChild As XmlElement In Feedocchildnode.ChildNodes
+                            If slotChild.Name = "charge_date" Then
+                                slotChild.InnerText = lineNode.ChildNodes(5).InnerText
                             End If
-                            If fragFeddochildnode.Name = "tk_id" Then
-                                fragFeddochildnode.InnerText = fradoc.ChildNodes(9).InnerText
+                            If slotChild.Name = "tk_id" Then
+                                slotChild.InnerText = lineNode.ChildNodes(9).InnerText
                             End If
-                            If fragFeddochildnode.Name = "charge_desc" Then
-                                fragFeddochildnode.InnerText = Replacequotes(fradoc.ChildNodes(10).InnerText)
+                            If slotChild.Name = "charge_desc" Then
+                                slotChild.InnerText = Replacequotes(lineNode.ChildNodes(10).InnerText)
                             End If
-                            If fragFeddochildnode.Name = "acca_task" Then
-                                fragFeddochildnode.InnerText = String.Empty
+                            If slotChild.Name = "acca_task" Then
+                                slotChild.InnerText = String.Empty
                             End If
-                            If fragFeddochildnode.Name = "acca_expense" Then
-                                fragFeddochildnode.InnerText = fradoc.ChildNodes(7).InnerText
+                            If slotChild.Name = "acca_expense" Then
+                                slotChild.InnerText = lineNode.ChildNodes(7).InnerText
                             End If
-                            If fragFeddochildnode.Name = "charge_type" Then
+                            If slotChild.Name = "charge_type" Then
                                 ' On expenses, units of "1" give "U" and anything else leaves the
                                 ' type empty.
-                                If fradoc.ChildNodes(2).InnerText <> "1" Then
-                                    fragFeddochildnode.InnerText = ""
+                                If lineNode.ChildNodes(2).InnerText <> "1" Then
+                                    slotChild.InnerText = ""
                                 Else
-                                    fragFeddochildnode.InnerText = "U"
+                                    slotChild.InnerText = "U"
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "units" Then
-                                If fradoc.ChildNodes(2).InnerText = String.Empty Then
-                                    fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "units" Then
+                                If lineNode.ChildNodes(2).InnerText = String.Empty Then
+                                    slotChild.InnerText = "0"
                                 Else
-                                    Dim No_Dot_Value As String = fradoc.ChildNodes(2).InnerText
-                                    fragFeddochildnode.InnerText = No_Dot_Value
+                                    Dim No_Dot_Value As String = lineNode.ChildNodes(2).InnerText
+                                    slotChild.InnerText = No_Dot_Value
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "rate" Then
-                                If fradoc.ChildNodes(12).InnerText = String.Empty Then
-                                    fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "rate" Then
+                                If lineNode.ChildNodes(12).InnerText = String.Empty Then
+                                    slotChild.InnerText = "0"
                                 Else
-                                    Dim No_Dot_Value As String = fradoc.ChildNodes(12).InnerText
-                                    fragFeddochildnode.InnerText = No_Dot_Value
+                                    Dim No_Dot_Value As String = lineNode.ChildNodes(12).InnerText
+                                    slotChild.InnerText = No_Dot_Value
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "base_amount" Then
-                                If fradoc.ChildNodes(4).InnerText = String.Empty Then
-                                    fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "base_amount" Then
+                                If lineNode.ChildNodes(4).InnerText = String.Empty Then
+                                    slotChild.InnerText = "0"
                                 Else
-                                    fragFeddochildnode.InnerText = fradoc.ChildNodes(4).InnerText
+                                    slotChild.InnerText = lineNode.ChildNodes(4).InnerText
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "total_amount" Then
-                                If fradoc.ChildNodes(4).InnerText = String.Empty Then
-                                    fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "total_amount" Then
+                                If lineNode.ChildNodes(4).InnerText = String.Empty Then
+                                    slotChild.InnerText = "0"
                                 Else
-                                    fragFeddochildnode.InnerText = fradoc.ChildNodes(4).InnerText
+                                    slotChild.InnerText = lineNode.ChildNodes(4).InnerText
                                 End If
                             End If
                         Next
@@ -1579,7 +1579,7 @@ Public Class frmImport
                 Else
                     ' With no expense lines, the slot right after the fees is emptied. It
                     ' serializes as "<expense></expense>" and is stripped at the end.
-                    Dim Feedocchildnode1 As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(k3)
+                    Dim Feedocchildnode1 As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(expenseSlot)
                     Feedocchildnode1.RemoveAll()
                 End If
                 Dim emptyTimeKeepernodecount As Integer
@@ -1600,48 +1600,48 @@ Public Class frmImport
                 Next
                 Dim tk As Integer
                 tk = 22
-                Dim money1 As Integer
+                Dim tkFeeLine As Integer
                 Dim tkvalue As String
-                money1 = 0
+                tkFeeLine = 0
 
                 tkvalue = String.Empty
                 templateDoc.LoadXml(strfees)
                 If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                    ' Two tksum entries per fee line, like the fee slots: money1 advances on odd
+                    ' Two tksum entries per fee line, like the fee slots: tkFeeLine advances on odd
                     ' tk only. An entry is filled only when the timekeeper id differs from the
                     ' last one written. Ids A, A, B fill the entries at 22 and 26 and leave the
                     ' others empty.
                     For tk = 22 To tk + feecount
                         Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(tk)
-                        Dim fradoc As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(money1), XmlElement)
-                        Dim mod1 As Integer = tk Mod 2
-                        If mod1 = 1 Then
-                            money1 = money1 + 1
+                        Dim lineNode As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(tkFeeLine), XmlElement)
+                        Dim modTk As Integer = tk Mod 2
+                        If modTk = 1 Then
+                            tkFeeLine = tkFeeLine + 1
                         End If
 
-                        If tkvalue <> fradoc.ChildNodes(9).InnerText Then
-                            For Each fradoc1 As XmlElement In Feedocchildnode.ChildNodes
-                                If fradoc1.Name = "tk_id" Then
-                                    fradoc1.InnerText = fradoc.ChildNodes(9).InnerText
-                                    tkvalue = fradoc.ChildNodes(9).InnerText
+                        If tkvalue <> lineNode.ChildNodes(9).InnerText Then
+                            For Each slotChild As XmlElement In Feedocchildnode.ChildNodes
+                                If slotChild.Name = "tk_id" Then
+                                    slotChild.InnerText = lineNode.ChildNodes(9).InnerText
+                                    tkvalue = lineNode.ChildNodes(9).InnerText
                                 End If
-                                If fradoc1.Name = "tk_lname" Then
-                                    fradoc1.InnerText = Replacequotes(fradoc.ChildNodes(13).InnerText)
+                                If slotChild.Name = "tk_lname" Then
+                                    slotChild.InnerText = Replacequotes(lineNode.ChildNodes(13).InnerText)
                                 End If
-                                If fradoc1.Name = "tk_fname" Then
-                                    fradoc1.InnerText = Replacequotes(csvtoxmInvoiceInfoNode.ChildNodes(31).InnerText)
+                                If slotChild.Name = "tk_fname" Then
+                                    slotChild.InnerText = Replacequotes(csvtoxmInvoiceInfoNode.ChildNodes(31).InnerText)
                                 End If
-                                If fradoc1.Name = "tk_level" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_level" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_rate" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_rate" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_hours" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_hours" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_cost" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_cost" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
                             Next
                         End If
@@ -1900,12 +1900,12 @@ Public Class frmImport
                 strfees = "<Fees>"
                 strExpense = "<Expence>"
                 For i As Integer = 0 To feeDoc.ChildNodes(0).ChildNodes.Count - 1
-                    Dim fragnode2 As XmlElement
-                    fragnode2 = CType(feeDoc.ChildNodes(0).ChildNodes(i), XmlElement)
-                    If fragnode2.ChildNodes(1).InnerText = "F" Or fragnode2.ChildNodes(1).InnerText = "IF" Then
-                        strfees = strfees + fragnode2.OuterXml
+                    Dim lineNode As XmlElement
+                    lineNode = CType(feeDoc.ChildNodes(0).ChildNodes(i), XmlElement)
+                    If lineNode.ChildNodes(1).InnerText = "F" Or lineNode.ChildNodes(1).InnerText = "IF" Then
+                        strfees = strfees + lineNode.OuterXml
                     Else
-                        strExpense = strExpense + fragnode2.OuterXml
+                        strExpense = strExpense + lineNode.OuterXml
                     End If
 
                 Next
@@ -1913,14 +1913,14 @@ Public Class frmImport
                 strExpense = strExpense + "</Expence>"
                 templateDoc.LoadXml(strfees)
 
-                Dim money As Integer
+                Dim feeLine As Integer
                 Dim k As Integer
                 Dim tempdecFeeAmount As Double
                 Dim FeeAmount As Double
                 Dim rateAmount As Double
                 Dim UnitAmount As Double
                 Dim TotalAmount As Double
-                money = 0
+                feeLine = 0
                 k = 23
                 tempdecFeeAmount = 0.0
                 FeeAmount = 0.0
@@ -1933,31 +1933,31 @@ Public Class frmImport
                     For k = 23 And k To k + feecount
                         Dim FeeAmountpos As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(k)
 
-                        Dim fragnode2 As XmlElement
-                        fragnode2 = CType(templateDoc.ChildNodes(0).ChildNodes(money), XmlElement)
+                        Dim lineNode As XmlElement
+                        lineNode = CType(templateDoc.ChildNodes(0).ChildNodes(feeLine), XmlElement)
                         Dim modFee As Integer = k Mod 2
 
                         If modFee <> 0 Then
 
 
-                            If fragnode2.ChildNodes(4).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(4).InnerText) Then
-                                tempdecFeeAmount = tempdecFeeAmount + CDbl(fragnode2.ChildNodes(4).InnerText)
+                            If lineNode.ChildNodes(4).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(4).InnerText) Then
+                                tempdecFeeAmount = tempdecFeeAmount + CDbl(lineNode.ChildNodes(4).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(3).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(3).InnerText) Then
-                                FeeAmount = CDbl(fragnode2.ChildNodes(3).InnerText)
+                            If lineNode.ChildNodes(3).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(3).InnerText) Then
+                                FeeAmount = CDbl(lineNode.ChildNodes(3).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(2).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(2).InnerText) Then
-                                UnitAmount = CDbl(fragnode2.ChildNodes(2).InnerText)
+                            If lineNode.ChildNodes(2).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(2).InnerText) Then
+                                UnitAmount = CDbl(lineNode.ChildNodes(2).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(12).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(12).InnerText) Then
-                                rateAmount = CDbl(fragnode2.ChildNodes(12).InnerText)
+                            If lineNode.ChildNodes(12).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(12).InnerText) Then
+                                rateAmount = CDbl(lineNode.ChildNodes(12).InnerText)
 
                             End If
-                            If fragnode2.ChildNodes(4).InnerText <> String.Empty And IsNumeric(fragnode2.ChildNodes(4).InnerText) Then
-                                TotalAmount = CDbl(fragnode2.ChildNodes(4).InnerText)
+                            If lineNode.ChildNodes(4).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(4).InnerText) Then
+                                TotalAmount = CDbl(lineNode.ChildNodes(4).InnerText)
 
                             End If
                             Dim c As Double
@@ -1967,85 +1967,85 @@ Public Class frmImport
                             If Math.Round(c, 2) <> TotalAmount Then
                                 ISAmountcorrect = False
                             End If
-                            If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
+                            If lineNode.ChildNodes(12).InnerText <> String.Empty Then
 
-                                For Each fragFeddochildnode As XmlElement In FeeAmountpos
-                                    If fragFeddochildnode.Name = "charge_date" Then
-                                        fragFeddochildnode.InnerText = fragnode2.ChildNodes(5).InnerText
+                                For Each slotChild As XmlElement In FeeAmountpos
+                                    If slotChild.Name = "charge_date" Then
+                                        slotChild.InnerText = lineNode.ChildNodes(5).InnerText
                                     End If
-                                    If fragFeddochildnode.Name = "tk_id" Then
-                                        fragFeddochildnode.InnerText = fragnode2.ChildNodes(9).InnerText
+                                    If slotChild.Name = "tk_id" Then
+                                        slotChild.InnerText = lineNode.ChildNodes(9).InnerText
                                     End If
-                                    If fragFeddochildnode.Name = "charge_desc" Then
+                                    If slotChild.Name = "charge_desc" Then
                                         If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                            fragFeddochildnode.InnerText = Replacequotes(fragnode2.ChildNodes(10).InnerText)
+                                            slotChild.InnerText = Replacequotes(lineNode.ChildNodes(10).InnerText)
                                         Else
-                                            fragFeddochildnode.InnerText = String.Empty
+                                            slotChild.InnerText = String.Empty
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "acca_task" Then
-                                        fragFeddochildnode.InnerText = String.Empty
+                                    If slotChild.Name = "acca_task" Then
+                                        slotChild.InnerText = String.Empty
                                     End If
-                                    If fragFeddochildnode.Name = "acca_activity" Then
-                                        fragFeddochildnode.InnerText = String.Empty
+                                    If slotChild.Name = "acca_activity" Then
+                                        slotChild.InnerText = String.Empty
                                     End If
-                                    If fragFeddochildnode.Name = "charge_type" Then
-                                        If fragnode2.ChildNodes(2).InnerText = "1" Then
-                                            fragFeddochildnode.InnerText = "F"
+                                    If slotChild.Name = "charge_type" Then
+                                        If lineNode.ChildNodes(2).InnerText = "1" Then
+                                            slotChild.InnerText = "F"
                                         Else
-                                            fragFeddochildnode.InnerText = "U"
+                                            slotChild.InnerText = "U"
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "units" Then
+                                    If slotChild.Name = "units" Then
                                         If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                            If fragnode2.ChildNodes(2).InnerText = String.Empty Then
-                                                fragFeddochildnode.InnerText = "0"
+                                            If lineNode.ChildNodes(2).InnerText = String.Empty Then
+                                                slotChild.InnerText = "0"
                                             Else
-                                                Dim No_Dot_Value As String = fragnode2.ChildNodes(2).InnerText
-                                                fragFeddochildnode.InnerText = No_Dot_Value
+                                                Dim No_Dot_Value As String = lineNode.ChildNodes(2).InnerText
+                                                slotChild.InnerText = No_Dot_Value
                                             End If
                                         Else
-                                            fragFeddochildnode.InnerText = "0"
+                                            slotChild.InnerText = "0"
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "rate" Then
+                                    If slotChild.Name = "rate" Then
                                         If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                            If fragnode2.ChildNodes(12).InnerText = String.Empty Then
-                                                fragFeddochildnode.InnerText = "0"
+                                            If lineNode.ChildNodes(12).InnerText = String.Empty Then
+                                                slotChild.InnerText = "0"
                                             Else
-                                                Dim No_Dot_Value As String = fragnode2.ChildNodes(12).InnerText
-                                                fragFeddochildnode.InnerText = No_Dot_Value
+                                                Dim No_Dot_Value As String = lineNode.ChildNodes(12).InnerText
+                                                slotChild.InnerText = No_Dot_Value
                                             End If
                                         Else
-                                            fragFeddochildnode.InnerText = "0"
+                                            slotChild.InnerText = "0"
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "base_amount" Then
-                                        If fragnode2.ChildNodes(4).InnerText = String.Empty Then
-                                            fragFeddochildnode.InnerText = "0"
+                                    If slotChild.Name = "base_amount" Then
+                                        If lineNode.ChildNodes(4).InnerText = String.Empty Then
+                                            slotChild.InnerText = "0"
                                         Else
                                             Dim UnitvalueNew As Double
                                             Dim rateValueNew As Double
-                                            If fragnode2.ChildNodes(2).InnerText <> String.Empty Then
-                                                UnitvalueNew = fragnode2.ChildNodes(2).InnerText
+                                            If lineNode.ChildNodes(2).InnerText <> String.Empty Then
+                                                UnitvalueNew = lineNode.ChildNodes(2).InnerText
                                             Else
                                                 UnitvalueNew = 0.0
                                             End If
 
-                                            If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
-                                                rateValueNew = fragnode2.ChildNodes(12).InnerText
+                                            If lineNode.ChildNodes(12).InnerText <> String.Empty Then
+                                                rateValueNew = lineNode.ChildNodes(12).InnerText
                                             Else
                                                 rateValueNew = 0.0
                                             End If
-                                            fragFeddochildnode.InnerText = UnitvalueNew * rateValueNew
+                                            slotChild.InnerText = UnitvalueNew * rateValueNew
 
                                         End If
                                     End If
-                                    If fragFeddochildnode.Name = "total_amount" Then
+                                    If slotChild.Name = "total_amount" Then
                                         If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                            fragFeddochildnode.InnerText = fragnode2.ChildNodes(4).InnerText
+                                            slotChild.InnerText = lineNode.ChildNodes(4).InnerText
                                         Else
-                                            fragFeddochildnode.InnerText = CStr(0)
+                                            slotChild.InnerText = CStr(0)
                                         End If
                                     End If
                                 Next
@@ -2056,55 +2056,55 @@ Public Class frmImport
 
                             ' Unlike UpdateNewLedesXML, the adjustment slot is filled even when
                             ' the adjustment amount is empty or zero.
-                            money = money + 1
+                            feeLine = feeLine + 1
 
-                            For Each fradoc As XmlElement In FeeAmountpos.ChildNodes
-                                If fradoc.Name = "charge_date" Then
-                                    fradoc.InnerText = fragnode2.ChildNodes(5).InnerText
+                            For Each slotChild As XmlElement In FeeAmountpos.ChildNodes
+                                If slotChild.Name = "charge_date" Then
+                                    slotChild.InnerText = lineNode.ChildNodes(5).InnerText
                                 End If
-                                If fradoc.Name = "tk_id" Then
-                                    fradoc.InnerText = fragnode2.ChildNodes(9).InnerText
+                                If slotChild.Name = "tk_id" Then
+                                    slotChild.InnerText = lineNode.ChildNodes(9).InnerText
                                 End If
-                                If fradoc.Name = "charge_desc" Then
-                                    If fragnode2.ChildNodes(12).InnerText <> String.Empty Then
-                                        fradoc.InnerText = "Adjustments"
+                                If slotChild.Name = "charge_desc" Then
+                                    If lineNode.ChildNodes(12).InnerText <> String.Empty Then
+                                        slotChild.InnerText = "Adjustments"
                                     Else
-                                        fradoc.InnerText = Replacequotes(fragnode2.ChildNodes(10).InnerText)
+                                        slotChild.InnerText = Replacequotes(lineNode.ChildNodes(10).InnerText)
                                     End If
                                 End If
-                                If fradoc.Name = "acca_task" Then
-                                    fradoc.InnerText = String.Empty
+                                If slotChild.Name = "acca_task" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc.Name = "acca_activity" Then
-                                    fradoc.InnerText = String.Empty
+                                If slotChild.Name = "acca_activity" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc.Name = "charge_type" Then
-                                    fradoc.InnerText = "F"
+                                If slotChild.Name = "charge_type" Then
+                                    slotChild.InnerText = "F"
                                 End If
-                                If fradoc.Name = "units" Then
-                                    If fragnode2.ChildNodes(2).InnerText = String.Empty Then
-                                        fradoc.InnerText = "0"
+                                If slotChild.Name = "units" Then
+                                    If lineNode.ChildNodes(2).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fradoc.InnerText = "1"
+                                        slotChild.InnerText = "1"
                                     End If
                                 End If
-                                If fradoc.Name = "rate" Then
-                                    If fragnode2.ChildNodes(3).InnerText = String.Empty Then
-                                        fradoc.InnerText = "0"
+                                If slotChild.Name = "rate" Then
+                                    If lineNode.ChildNodes(3).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fradoc.InnerText = fragnode2.ChildNodes(3).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(3).InnerText
                                     End If
                                 End If
-                                If fradoc.Name = "base_amount" Then
-                                    If fragnode2.ChildNodes(3).InnerText = String.Empty Then
-                                        fradoc.InnerText = "0"
+                                If slotChild.Name = "base_amount" Then
+                                    If lineNode.ChildNodes(3).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fradoc.InnerText = fragnode2.ChildNodes(3).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(3).InnerText
                                     End If
                                 End If
-                                If fradoc.Name = "total_amount" Then
+                                If slotChild.Name = "total_amount" Then
 
-                                    fradoc.InnerText = fragnode2.ChildNodes(4).InnerText
+                                    slotChild.InnerText = lineNode.ChildNodes(4).InnerText
                                 End If
                             Next
                         End If
@@ -2116,94 +2116,94 @@ Public Class frmImport
                     Dim FeeAmountpos1 As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(k)
                     FeeAmountpos1.RemoveAll()
                 End If
-                Dim money3 As Integer
-                Dim k3 As Integer
+                Dim expenseLine As Integer
+                Dim expenseSlot As Integer
                 Dim tempdecExpanseAmount As Double
 
 
                 templateDoc.LoadXml(strExpense)
-                k3 = 24 + feecount
+                expenseSlot = 24 + feecount
 
                 If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                    For k3 = 23 + feecount + 1 And k3 To k3 + Expencecount
-                        Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(k3)
-                        Dim fradoc As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(money3), XmlElement)
-                        money3 = money3 + 1
-                        If fradoc.ChildNodes(4).InnerText <> String.Empty And IsNumeric(fradoc.ChildNodes(4).InnerText) Then
-                            tempdecExpanseAmount = tempdecExpanseAmount + CDbl(fradoc.ChildNodes(4).InnerText)
+                    For expenseSlot = 23 + feecount + 1 And expenseSlot To expenseSlot + Expencecount
+                        Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(expenseSlot)
+                        Dim lineNode As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(expenseLine), XmlElement)
+                        expenseLine = expenseLine + 1
+                        If lineNode.ChildNodes(4).InnerText <> String.Empty And IsNumeric(lineNode.ChildNodes(4).InnerText) Then
+                            tempdecExpanseAmount = tempdecExpanseAmount + CDbl(lineNode.ChildNodes(4).InnerText)
 
                         End If
-                        For Each fragFeddochildnode As XmlElement In Feedocchildnode.ChildNodes
-                            If fragFeddochildnode.Name = "charge_date" Then
-                                fragFeddochildnode.InnerText = fradoc.ChildNodes(5).InnerText
+                        For Each slotChild As XmlElement In Feedocchildnode.ChildNodes
+                            If slotChild.Name = "charge_date" Then
+                                slotChild.InnerText = lineNode.ChildNodes(5).InnerText
                             End If
-                            If fragFeddochildnode.Name = "tk_id" Then
-                                fragFeddochildnode.InnerText = fradoc.ChildNodes(9).InnerText
+                            If slotChild.Name = "tk_id" Then
+                                slotChild.InnerText = lineNode.ChildNodes(9).InnerText
                             End If
-                            If fragFeddochildnode.Name = "charge_desc" Then
+                            If slotChild.Name = "charge_desc" Then
                                 ' ChildNodes(0) is LINE_ITEM_NUMBER. A line with an empty number
                                 ' gets an empty description and zeros below.
-                                If fradoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                    fragFeddochildnode.InnerText = Replacequotes(fradoc.ChildNodes(10).InnerText)
+                                If lineNode.ChildNodes(0).ChildNodes.Count > 0 Then
+                                    slotChild.InnerText = Replacequotes(lineNode.ChildNodes(10).InnerText)
                                 Else
-                                    fragFeddochildnode.InnerText = String.Empty
+                                    slotChild.InnerText = String.Empty
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "acca_task" Then
-                                fragFeddochildnode.InnerText = String.Empty
+                            If slotChild.Name = "acca_task" Then
+                                slotChild.InnerText = String.Empty
                             End If
-                            If fragFeddochildnode.Name = "acca_expense" Then
-                                If fradoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                    If fradoc.ChildNodes(7).InnerText = String.Empty Then
-                                        fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "acca_expense" Then
+                                If lineNode.ChildNodes(0).ChildNodes.Count > 0 Then
+                                    If lineNode.ChildNodes(7).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fragFeddochildnode.InnerText = fradoc.ChildNodes(7).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(7).InnerText
                                     End If
                                 Else
-                                    fragFeddochildnode.InnerText = "0"
+                                    slotChild.InnerText = "0"
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "charge_type" Then
-                                fragFeddochildnode.InnerText = String.Empty
+                            If slotChild.Name = "charge_type" Then
+                                slotChild.InnerText = String.Empty
                             End If
-                            If fragFeddochildnode.Name = "units" Then
-                                If fradoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                    If fradoc.ChildNodes(2).InnerText = String.Empty Then
-                                        fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "units" Then
+                                If lineNode.ChildNodes(0).ChildNodes.Count > 0 Then
+                                    If lineNode.ChildNodes(2).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fragFeddochildnode.InnerText = fradoc.ChildNodes(2).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(2).InnerText
                                     End If
                                 Else
-                                    fragFeddochildnode.InnerText = "0"
+                                    slotChild.InnerText = "0"
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "rate" Then
-                                If fradoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                    If fradoc.ChildNodes(12).InnerText = String.Empty Then
-                                        fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "rate" Then
+                                If lineNode.ChildNodes(0).ChildNodes.Count > 0 Then
+                                    If lineNode.ChildNodes(12).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fragFeddochildnode.InnerText = fradoc.ChildNodes(12).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(12).InnerText
                                     End If
                                 Else
-                                    fragFeddochildnode.InnerText = "0"
+                                    slotChild.InnerText = "0"
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "base_amount" Then
-                                If fradoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                                    If fradoc.ChildNodes(4).InnerText = String.Empty Then
-                                        fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "base_amount" Then
+                                If lineNode.ChildNodes(0).ChildNodes.Count > 0 Then
+                                    If lineNode.ChildNodes(4).InnerText = String.Empty Then
+                                        slotChild.InnerText = "0"
                                     Else
-                                        fragFeddochildnode.InnerText = fradoc.ChildNodes(4).InnerText
+                                        slotChild.InnerText = lineNode.ChildNodes(4).InnerText
                                     End If
                                 Else
-                                    fragFeddochildnode.InnerText = "0"
+                                    slotChild.InnerText = "0"
                                 End If
                             End If
-                            If fragFeddochildnode.Name = "total_amount" Then
-                                If fradoc.ChildNodes(4).InnerText = String.Empty Then
-                                    fragFeddochildnode.InnerText = "0"
+                            If slotChild.Name = "total_amount" Then
+                                If lineNode.ChildNodes(4).InnerText = String.Empty Then
+                                    slotChild.InnerText = "0"
                                 Else
-                                    fragFeddochildnode.InnerText = fradoc.ChildNodes(4).InnerText
+                                    slotChild.InnerText = lineNode.ChildNodes(4).InnerText
                                 End If
                             End If
                         Next
@@ -2212,7 +2212,7 @@ Public Class frmImport
                     ' With no expense lines, the slot at 24 + feecount is emptied. Only
                     ' "<fee></fee>" is stripped at the end of this method, so it stays in the
                     ' output.
-                    Dim Feedocchildnode1 As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(k3)
+                    Dim Feedocchildnode1 As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(expenseSlot)
                     Feedocchildnode1.RemoveAll()
                 End If
 
@@ -2231,44 +2231,44 @@ Public Class frmImport
 
                 Dim tk As Integer
                 tk = 22
-                Dim money1 As Integer
+                Dim tkFeeLine As Integer
                 Dim tkvalue As String
-                money1 = 0
+                tkFeeLine = 0
 
                 tkvalue = String.Empty
                 templateDoc.LoadXml(strfees)
                 If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
                     For tk = 22 To tk + feecount
                         Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(3).ChildNodes(6).ChildNodes(tk)
-                        Dim fradoc As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(money1), XmlElement)
-                        Dim mod1 As Integer = tk Mod 2
-                        If mod1 = 1 Then
-                            money1 = money1 + 1
+                        Dim lineNode As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(tkFeeLine), XmlElement)
+                        Dim modTk As Integer = tk Mod 2
+                        If modTk = 1 Then
+                            tkFeeLine = tkFeeLine + 1
                         End If
 
-                        If tkvalue <> fradoc.ChildNodes(9).InnerText Then
-                            For Each fradoc1 As XmlElement In Feedocchildnode.ChildNodes
-                                If fradoc1.Name = "tk_id" Then
-                                    fradoc1.InnerText = fradoc.ChildNodes(9).InnerText
-                                    tkvalue = fradoc.ChildNodes(9).InnerText
+                        If tkvalue <> lineNode.ChildNodes(9).InnerText Then
+                            For Each slotChild As XmlElement In Feedocchildnode.ChildNodes
+                                If slotChild.Name = "tk_id" Then
+                                    slotChild.InnerText = lineNode.ChildNodes(9).InnerText
+                                    tkvalue = lineNode.ChildNodes(9).InnerText
                                 End If
-                                If fradoc1.Name = "tk_lname" Then
-                                    fradoc1.InnerText = Replacequotes(fradoc.ChildNodes(13).InnerText)
+                                If slotChild.Name = "tk_lname" Then
+                                    slotChild.InnerText = Replacequotes(lineNode.ChildNodes(13).InnerText)
                                 End If
-                                If fradoc1.Name = "tk_fname" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_fname" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_level" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_level" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_rate" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_rate" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_hours" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_hours" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
-                                If fradoc1.Name = "tk_cost" Then
-                                    fradoc1.InnerText = String.Empty
+                                If slotChild.Name = "tk_cost" Then
+                                    slotChild.InnerText = String.Empty
                                 End If
                             Next
                         End If
