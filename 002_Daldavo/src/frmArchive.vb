@@ -73,7 +73,7 @@ Public Class frmArchive
         Dim strReturn As String
         Dim strFilename As String
         Dim m_strArchivedFolder As String
-        Dim op As ListViewItem
+        Dim item As ListViewItem
         Try
             ' Every other handler builds its paths from this field, so initForm must run before
             ' any button is used.
@@ -123,11 +123,11 @@ Public Class frmArchive
                             ' The item's own Text is left empty, so it sits under the 20-pixel
                             ' checkbox column. SubItems(1) to (3) then fall under InvoiceNo,
                             ' ClubRefNo and Description.
-                            op = New ListViewItem
-                            op.SubItems.Add(strFilename.Trim)
-                            op.SubItems.Add(m_objInvoice.invoicetoclubreference.Trim)
-                            op.SubItems.Add(m_objInvoice.Description.Trim())
-                            lvwArchivedInvoice.Items.Add(op)
+                            item = New ListViewItem
+                            item.SubItems.Add(strFilename.Trim)
+                            item.SubItems.Add(m_objInvoice.invoicetoclubreference.Trim)
+                            item.SubItems.Add(m_objInvoice.Description.Trim())
+                            lvwArchivedInvoice.Items.Add(item)
                             m_objInvoice = Nothing
                         Else
                             ' Files that fail the version check are moved to Data\Reject in the
@@ -219,15 +219,15 @@ Public Class frmArchive
         On Error GoTo Err_TB
         Dim locfileinfo As String
         Dim fallback As String
-        Dim lobJInvoice As clsInvoice
+        Dim objInvoice As clsInvoice
         Dim ndeList As XmlNode
         Dim ndeClub As XmlElement
         Dim ClubID As String
 
         locfileinfo = filename
 
-        lobJInvoice = New BL.clsInvoice
-        lobJInvoice.LoadInvoice(Invoice)
+        objInvoice = New BL.clsInvoice
+        objInvoice.LoadInvoice(Invoice)
 
         ndeList = SysRefDataXMLDoc.SelectSingleNode("/systemdefaults/clublist")
 
@@ -237,17 +237,17 @@ Public Class frmArchive
                 ClubID = ndeClub.GetAttribute("ID")
                 ' ClubID is a String and Val returns a Double, so the comparison is numeric. For
                 ' example, an ID of "007" matches an invoicetoID of "7".
-                If ClubID = Val(lobJInvoice.invoicetoID) Then
+                If ClubID = Val(objInvoice.invoicetoID) Then
                     locfileinfo = Mid(locfileinfo, 1, Len(locfileinfo) - 4)
                     Dim item As New ListViewItem
                     item.SubItems.Add(locfileinfo.Trim)
-                    item.SubItems.Add(lobJInvoice.invoicetoclubreference.Trim)
-                    item.SubItems.Add(lobJInvoice.Description.Trim())
+                    item.SubItems.Add(objInvoice.invoicetoclubreference.Trim)
+                    item.SubItems.Add(objInvoice.Description.Trim())
                     lvwArchivedInvoice.Items.Add(item)
                 End If
             End If
         Next
-        lobJInvoice = Nothing
+        objInvoice = Nothing
         Exit Sub
 Err_TB:
         ' Rethrows with this form's name appended to the source. btnFind_Click catches it, so one

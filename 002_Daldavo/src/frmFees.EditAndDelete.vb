@@ -165,8 +165,8 @@ Partial Public Class frmFees
     Private Sub btnThirdPartyDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThirdPartyDelete.Click
         Const cstrFunctionName As String = "::btnThirdPartyDelete_Click"
         Try
-            Dim n As Integer = dgvThirdPartyPayments.CurrentRow.Index
-            m_dtThirdPartydFee.Rows.RemoveAt(n)
+            Dim intTRow As Integer = dgvThirdPartyPayments.CurrentRow.Index
+            m_dtThirdPartydFee.Rows.RemoveAt(intTRow)
             PopulatePaymentsToYou(1, m_dtThirdPartydFee) '3rd party
             fgTPSummary()
             CheckButtons()
@@ -179,8 +179,8 @@ Partial Public Class frmFees
     Private Sub btnThirdPartyDisburseDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThirdPartyDisburseDelete.Click
         Const cstrFunctionName As String = "::btnThirdPartyDisburseDelete_Click"
         Try
-            Dim nn As Integer = dgvThirdPartyDisburse.CurrentRow.Index
-            m_dtThirdPartydDisburse.Rows.RemoveAt(nn)
+            Dim intTRow As Integer = dgvThirdPartyDisburse.CurrentRow.Index
+            m_dtThirdPartydDisburse.Rows.RemoveAt(intTRow)
             PopulateDisbursements(1, m_dtThirdPartydDisburse)
             TotTPDisbursements()
             CheckButtons()

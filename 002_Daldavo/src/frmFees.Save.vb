@@ -210,8 +210,8 @@ Partial Public Class frmFees
                 '=====> import invoice
                 Dim j As Integer
                 For j = 0 To lstAttached.Items.Count - 1
-                    Dim fle As FileInfo = New FileInfo(lstAttached.Items.Item(j).ToString)
-                    If fle.Exists Then
+                    Dim fileAttached As FileInfo = New FileInfo(lstAttached.Items.Item(j).ToString)
+                    If fileAttached.Exists Then
                         EncodeWithString(lstAttached.Items.Item(j).ToString)
 
                     Else

@@ -388,29 +388,29 @@ Public Class frmImport
                     promptinvoice = n.DocumentElement.ChildNodes(i)
                     ' The positions follow the transform's output layout. A "--" incidentDate is
                     ' replaced by today in yyyy-MM-dd form.
-                    Dim v As XmlElement = promptinvoice.ChildNodes(0).ChildNodes(2)
-                    If Not v Is Nothing Then
-                        If v.Attributes("incidentDate").Value = "--" Then
-                            v.Attributes("incidentDate").Value = System.DateTime.Now().ToString("yyyy-MM-dd")
+                    Dim invoiceInformation As XmlElement = promptinvoice.ChildNodes(0).ChildNodes(2)
+                    If Not invoiceInformation Is Nothing Then
+                        If invoiceInformation.Attributes("incidentDate").Value = "--" Then
+                            invoiceInformation.Attributes("incidentDate").Value = System.DateTime.Now().ToString("yyyy-MM-dd")
                         End If
 
                     End If
-                    Dim p As XmlElement = promptinvoice.ChildNodes(3).ChildNodes(0)
+                    Dim fees As XmlElement = promptinvoice.ChildNodes(3).ChildNodes(0)
 
                     ' A child with a "--" date is removed, and only that child. The loop runs over
                     ' a copy of the list, so a removal does not end it early.
-                    For Each x As XmlNode In p.ChildNodes.Cast(Of XmlNode)().ToList()
+                    For Each x As XmlNode In fees.ChildNodes.Cast(Of XmlNode)().ToList()
                         If x.Attributes("date").Value = "--" Then
-                            p.RemoveChild(x)
+                            fees.RemoveChild(x)
                         End If
                     Next
-                    Dim _TotalTimeTkvalue As Double = 0.0
+                    Dim _totalCorrespondentDue As Double = 0.0
                     Dim expencevalue As Double = 0.0
                     Dim feevalue As Double = 0.0
 
-                    Dim pt As XmlElement = promptinvoice.ChildNodes(3)
+                    Dim payments As XmlElement = promptinvoice.ChildNodes(3)
 
-                    For Each z As XmlNode In pt.ChildNodes(0)
+                    For Each z As XmlNode In payments.ChildNodes(0)
                         ' Empty and "NaN" amounts are skipped. Any other non-numeric text makes
                         ' CDbl throw, which aborts the rest of the import. CDbl parses with the
                         ' current culture.
@@ -421,55 +421,54 @@ Public Class frmImport
                         End If
                     Next
 
-                    For Each q As XmlNode In pt.ChildNodes(1)
+                    For Each q As XmlNode In payments.ChildNodes(1)
                         If q.Attributes("amount").Value <> String.Empty And q.Attributes("amount").Value <> "NaN" Then
                             expencevalue = expencevalue + CDbl(q.Attributes("amount").Value)
 
                         End If
                     Next
 
-                    _TotalTimeTkvalue = feevalue + expencevalue
-                    Dim pi As XmlElement = promptinvoice.ChildNodes(2)
+                    _totalCorrespondentDue = feevalue + expencevalue
+                    Dim summary As XmlElement = promptinvoice.ChildNodes(2)
                     Dim _totalTaxValue As Double = 0.0
-                    If ((pi.Attributes("totalTaxes").Value <> String.Empty) And (pi.Attributes("totalTaxes").Value <> "NaN")) = True Then
-                        _totalTaxValue = CDbl(pi.Attributes("totalTaxes").Value)
+                    If ((summary.Attributes("totalTaxes").Value <> String.Empty) And (summary.Attributes("totalTaxes").Value <> "NaN")) = True Then
+                        _totalTaxValue = CDbl(summary.Attributes("totalTaxes").Value)
                     End If
-                    Dim _TotalthirdTimeTkphours As Double = 0.0
-                    Dim _totalThirdExpenseValue As Double = 0.0
-                    Dim _totalThirdValue As Double = 0.0
-                    Dim pi2 As XmlElement = promptinvoice.ChildNodes(4)
-                    For Each x As XmlNode In pi2.ChildNodes(0)
+                    Dim _totalThirdPartyDue As Double = 0.0
+                    Dim _totalThirdFeeValue As Double = 0.0
+                    Dim _totalThirdDisbursementValue As Double = 0.0
+                    Dim thirdPartyPayments As XmlElement = promptinvoice.ChildNodes(4)
+                    For Each x As XmlNode In thirdPartyPayments.ChildNodes(0)
                         If x.Attributes("amount").Value <> String.Empty And x.Attributes("amount").Value <> "NaN" Then
-                            _totalThirdExpenseValue = _totalThirdExpenseValue + CDbl(x.Attributes("amount").Value)
+                            _totalThirdFeeValue = _totalThirdFeeValue + CDbl(x.Attributes("amount").Value)
 
                         End If
                     Next
 
-                    For Each y As XmlNode In pi2.ChildNodes(1)
+                    For Each y As XmlNode In thirdPartyPayments.ChildNodes(1)
 
                         If y.Attributes("amount").Value <> String.Empty And y.Attributes("amount").Value <> "NaN" Then
-                            _totalThirdValue = _totalThirdValue + CDbl(y.Attributes("amount").Value)
+                            _totalThirdDisbursementValue = _totalThirdDisbursementValue + CDbl(y.Attributes("amount").Value)
 
                         End If
                     Next
-                    _TotalthirdTimeTkphours = _totalThirdExpenseValue + _totalThirdValue
+                    _totalThirdPartyDue = _totalThirdFeeValue + _totalThirdDisbursementValue
 
-                    Dim pi3 As XmlElement = promptinvoice.ChildNodes(2)
                     Dim _totalThirdtaxval As Double = 0.0
-                    If pi3.Attributes("totalThirdPartyTaxes").Value <> String.Empty And pi3.Attributes("totalThirdPartyTaxes").Value <> "NaN" Then
-                        _totalThirdtaxval = CDbl(pi3.Attributes("totalThirdPartyTaxes").Value)
+                    If summary.Attributes("totalThirdPartyTaxes").Value <> String.Empty And summary.Attributes("totalThirdPartyTaxes").Value <> "NaN" Then
+                        _totalThirdtaxval = CDbl(summary.Attributes("totalThirdPartyTaxes").Value)
 
                     End If
 
-                    _TotalthirdTimeTkphours = _TotalthirdTimeTkphours + _totalThirdtaxval
-                    _TotalTimeTkvalue = _TotalTimeTkvalue + _totalTaxValue
+                    _totalThirdPartyDue = _totalThirdPartyDue + _totalThirdtaxval
+                    _totalCorrespondentDue = _totalCorrespondentDue + _totalTaxValue
                     Dim _TotaldueValue As Double
                     ' Fees 100 + expenses 20 + tax 12 = 132. Third-party 30 + 5 + tax 3 = 38.
                     ' amountPayable is 170.
-                    _TotaldueValue = _TotalTimeTkvalue + _TotalthirdTimeTkphours
+                    _TotaldueValue = _totalCorrespondentDue + _totalThirdPartyDue
                     ' The Double is turned into text with the current culture, so 170.5 may be
                     ' written as "170,5".
-                    pi.Attributes("amountPayable").Value = _TotaldueValue
+                    summary.Attributes("amountPayable").Value = _TotaldueValue
                     Dim partialinv As String = promptinvoice.OuterXml
                     Dim IsSaved As Boolean
                     ' An existing file is never overwritten. That invoice is reported and skipped

@@ -240,26 +240,26 @@ Public Class frmOptions
                     xe = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/memberlist")
             End Select
 
-            Dim chil As Xml.XmlElement
+            Dim child As Xml.XmlElement
             Dim strValue As String
             Dim strIterator As String
             ' Matching uses Accname for Bank, the text for Disbursements and the name attribute
             ' otherwise. Each must equal what cmbEditMyRef_Change shows, or the selected entry is
             ' never found.
-            For Each chil In xe.ChildNodes
+            For Each child In xe.ChildNodes
                 If Me.cmbEditMyRef.Text = "Bank" Then
-                    strIterator = chil.GetAttribute("Accname")
+                    strIterator = child.GetAttribute("Accname")
                 ElseIf Me.cmbEditMyRef.Text = "Disbursements" Then
-                    strIterator = chil.InnerText
+                    strIterator = child.InnerText
                 Else
-                    strIterator = chil.GetAttribute("name")
+                    strIterator = child.GetAttribute("name")
                 End If
 
                 strValue = Me.lstElements.SelectedItem.ToString
                 If strValue = strIterator Then
                     ' The removal changes only the in-memory document; nothing in this form writes
                     ' it back to a file.
-                    xe.RemoveChild(chil)
+                    xe.RemoveChild(child)
                     Me.lstElements.Items.Remove(strValue)
                 End If
             Next
