@@ -461,7 +461,7 @@ Partial Public Class frmFees
             If Len(cmbInvTo.Text) = 0 Then Exit Sub
             Me.lblInvToName.Text = "c/o :"
             btnAddress.Visible = True
-            Hidden()
+            GetMemberDetails()
         Catch ex As Exception
             Err.Raise(Err.Number, Err.Source & "->" & TypeName(Me) & strModule, Err.Description)
         End Try

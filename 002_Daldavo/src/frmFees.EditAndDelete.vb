@@ -217,7 +217,7 @@ Partial Public Class frmFees
         Dim intCharLoc As Integer
         Dim dblValue As Double
         If Len(txtThirdPartyLocalTaxes.Text) = 0 Then
-            dblValue = CDbl(0)
+            dblValue = 0
         ElseIf IsNumeric(txtThirdPartyLocalTaxes.Text) = True Then
             dblValue = CDbl(txtThirdPartyLocalTaxes.Text)
         ElseIf txtThirdPartyLocalTaxes.Text = objLocalSetting.GetDecimalSep Or InStr(txtThirdPartyLocalTaxes.Text, "-") <> 0 Then
@@ -255,7 +255,7 @@ Partial Public Class frmFees
         Dim intCharLoc As Integer
         Dim dblValue As Double
         If Len(txtCorresTotalVAT.Text) = 0 Then
-            dblValue = CDbl(0)
+            dblValue = 0
         ElseIf IsNumeric(txtCorresTotalVAT.Text) = True Then
             dblValue = CDbl(txtCorresTotalVAT.Text)
         ElseIf txtCorresTotalVAT.Text = objLocalSetting.GetDecimalSep Or InStr(txtCorresTotalVAT.Text, "-") <> 0 Then
@@ -348,7 +348,7 @@ Partial Public Class frmFees
         Dim intCharLoc As Integer
         Dim dblValue As Double
         If Len(txtThirdPartyVATNumber.Text) = 0 Then
-            dblValue = CDbl(0)
+            dblValue = 0
         ElseIf IsNumeric(txtThirdPartyVATNumber.Text) = True Then
             dblValue = CDbl(txtThirdPartyVATNumber.Text)
         ElseIf txtThirdPartyVATNumber.Text = objLocalSetting.GetDecimalSep Or InStr(txtThirdPartyVATNumber.Text, "-") <> 0 Then

@@ -51,8 +51,8 @@ Partial Public Class frmFees
         End Try
     End Sub
 
-    Private Sub Hidden()
-        Dim strMethodName As String = "::Hidden"
+    Private Sub GetMemberDetails()
+        Dim strMethodName As String = "::GetMemberDetails"
         Try
 
             ' An empty combo leaves the previously chosen member's name, address and VAT
@@ -65,8 +65,6 @@ Partial Public Class frmFees
             ' Every child of memberlist is cast to XmlElement in the loop below, so a non-element
             ' child there raises an error.
             Dim xmlObjNode As XmlElement = m_objCommon.General.refdata.SelectSingleNode("/invoicedefaults/memberlist")
-            Dim len As Integer
-            len = 0
 
             If Not xmlObjNode Is Nothing Then
 
@@ -107,7 +105,6 @@ Partial Public Class frmFees
                             Exit For
                         End If
                     End If
-                    len = len + 1
                 Next
 
             End If
@@ -150,7 +147,7 @@ Partial Public Class frmFees
                     ' This runs on every text change, including each keystroke. Partial names
                     ' match nothing, so the stored member details stay as they were until the text
                     ' equals a member name exactly.
-                    Hidden()
+                    GetMemberDetails()
                 End If
             End If
         Catch Ex As Exception

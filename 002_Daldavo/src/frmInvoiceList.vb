@@ -30,7 +30,7 @@ Public Class frmInvoiceList
   Private m_Filename As String                 ' The XML file name to upload
   Private m_fileID As String
   ''' <summary>
-  ''' Holds the ID of the club whose alias matches the combo text, as set by CheckClubID. TestASP2
+  ''' Holds the ID of the club whose alias matches the combo text, as set by CheckClubID. SubmitInvoice
   ''' posts it as FolderID.
   ''' </summary>
   Private ClubID As Integer
@@ -179,7 +179,7 @@ Public Class frmInvoiceList
         If cmbClubList.Text = xmlClubNode.Attributes.GetNamedItem("alias").Value Then
           strClubID = xmlClubNode.GetAttribute("ID")
           ' ClubID is set whenever the alias matches the combo text, even if this invoice belongs
-          ' elsewhere. It therefore holds the selected club, which TestASP2 posts as FolderID.
+          ' elsewhere. It therefore holds the selected club, which SubmitInvoice posts as FolderID.
           ClubID = CInt(xmlClubNode.GetAttribute("ID"))
           ' Val normalises the invoice's club ID before comparing as text. For example, "007"
           ' becomes 7 and then "7", which matches ID="7".
@@ -336,7 +336,7 @@ Public Class frmInvoiceList
                 'now load the invoice into the object
                 m_objInvoice.LoadInvoice(strOriginalInBox & lstInvoices.Items(iCount).SubItems(1).Text & ".xml")
                 ' AddDateStamp works on the m_objInvoice loaded on the line above, so it must
-                ' follow LoadInvoice. SaveArchive runs before the upload, whatever TestASP2
+                ' follow LoadInvoice. SaveArchive runs before the upload, whatever SubmitInvoice
                 ' returns.
                 AddDateStamp(strOriginalInBox & lstInvoices.Items(iCount).SubItems(1).Text & ".xml")
 
@@ -344,13 +344,13 @@ Public Class frmInvoiceList
                 xmlSend = New XmlDocument
                 xmlSend.Load(strOriginalInBox & lstInvoices.Items(iCount).SubItems(1).Text & ".xml")
 
-                ' SetupXML fills m_strXML and m_Filename, which TestASP2 posts, so it must come
-                ' before TestASP2.
+                ' SetupXML fills m_strXML and m_Filename, which SubmitInvoice posts, so it must come
+                ' before SubmitInvoice.
                 SetupXML(lstInvoices.Items(iCount).SubItems(1).Text)
 
                 ' Invoices already sent in this run stay archived. This one and the rest stay in
                 ' Data\Invoices.
-                If TestASP2(strOriginalInBox & lstInvoices.Items(iCount).SubItems(1).Text & ".xml") = False Then
+                If SubmitInvoice(strOriginalInBox & lstInvoices.Items(iCount).SubItems(1).Text & ".xml") = False Then
                       'sending of the invoice failed, so you must not move the files not try to upload any other invoices
                       Exit For
                 End If
@@ -488,9 +488,9 @@ Public Class frmInvoiceList
     End Try
   End Sub
 
-  Public Function TestASP2(ByVal fileName As String) As Boolean
+  Public Function SubmitInvoice(ByVal fileName As String) As Boolean
     Dim blnSendInvoiceSuccess As Boolean = False
-    Const PROCEDURE As String = "::TestASP2"
+    Const PROCEDURE As String = "::SubmitInvoice"
     Dim blnSendRequest As Boolean
     Dim objHttpRequest As clsHttpRequest
     Dim requestStream As IO.Stream = Nothing
@@ -540,7 +540,7 @@ Public Class frmInvoiceList
 
       '' Create POST data and convert it to a byte array.
       Dim requestParameters As New System.Text.StringBuilder
-      ' TestASP2 has no inputs of its own for the body. FolderID comes from ClubID (set by
+      ' SubmitInvoice has no inputs of its own for the body. FolderID comes from ClubID (set by
       ' CheckClubID), and the file name and XML come from SetupXML, which must run first.
       requestParameters.Append("FolderID=" & HttpUtility.UrlEncode(folderID))
       requestParameters.Append("&XMLFilename=" & HttpUtility.UrlEncode(xmlFilename))
