@@ -11,9 +11,6 @@ Partial Public Class frmFees
     Inherits System.Windows.Forms.Form
 
 
-#Region "eFees New Code "
-
-#End Region
 
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim sCurrentProcedure As String = "::btnNext"

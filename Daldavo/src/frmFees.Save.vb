@@ -5,10 +5,6 @@ Imports System.Convert
 Partial Public Class frmFees
     Inherits System.Windows.Forms.Form
 
-#Region "variable"
-
-
-#End Region
 
 
 

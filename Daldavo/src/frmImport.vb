@@ -1507,9 +1507,9 @@ Public Class frmImport
                 expenseSlot = 23 + feecount + 1
                 tempdecExpanseAmount = 0.0
                 If templateDoc.ChildNodes(0).ChildNodes.Count > 0 Then
-                    ' expenseSlot already holds the start value, so the And leaves it unchanged. The loop
-                    ' covers Expencecount + 1 slots, one per expense line, read in order through
-                    ' expenseLine, which starts at 0.
+                    ' expenseSlot already holds the start value, so the And leaves it unchanged.
+                    ' The loop covers Expencecount + 1 slots, one per expense line, read in order
+                    ' through expenseLine, which starts at 0.
                     For expenseSlot = 23 + feecount + 1 And expenseSlot To expenseSlot + Expencecount
                         Dim Feedocchildnode As XmlNode = templateInvoiceRootNode.ChildNodes(TemplateFristNodePos).ChildNodes(6).ChildNodes(expenseSlot)
                         Dim lineNode As XmlElement = CType(templateDoc.ChildNodes(0).ChildNodes(expenseLine), XmlElement)
