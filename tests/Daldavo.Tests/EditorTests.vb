@@ -82,6 +82,7 @@ Public Class EditorTests
             FillFee(run, addFees, Day(2024, 2, 12), "Jo Diver", "100", "3", "300", "Hold inspection")
             run.Click(addFees.btnOk)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvCorresFees.Rows.Count) = 2)
+            run.WaitClosed(addFees)
             Assert.Equal(100, Val(Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//Contractor_List/ContractorName[@name='Jo Diver']/@rate")))
             ' Edit it to four hours, then delete the first fee.
             PickRow(run, fees.dgvCorresFees, 1)
@@ -93,6 +94,7 @@ Public Class EditorTests
                      End Sub)
             run.Click(addFees.btnOk)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.txtCorresTotalPay.Text) = "1,000.00")
+            run.WaitClosed(addFees)
             PickRow(run, fees.dgvCorresFees, 0)
             run.Click(fees.btnCorresFeesDelete)
             ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvCorresFees.Rows.Count) = 1)
@@ -152,6 +154,7 @@ Public Class EditorTests
                 FillFee(run, addFees, New Date(2024, 2, 12).ToString("d", swedish), "Harbour Divers", "12,5", "2", "25", "Hull inspection")
                 run.Click(addFees.btnOk)
                 ProgramRun.WaitUntil(Function() run.OnUi(Function() fees.dgvThirdPartyPayments.Rows.Count) = 1)
+                run.WaitClosed(addFees)
                 Assert.Equal("12.5", Attr(ProgramRun.DataPath("Lookup", "refdata.xml"), "//ThirdPartyContractor_List/ContractorName[@name='Harbour Divers']/@rate"))
                 Cancel(run, fees)
             End Using
